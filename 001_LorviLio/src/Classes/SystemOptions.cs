@@ -1,0 +1,10 @@
+namespace LorviLio.Classes
+{
+    class SystemOptions
+    {
+        public SystemOptions()
+        {
+
+        }
+    }
+}
