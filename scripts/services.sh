@@ -1,0 +1,41 @@
+# Shared by test.sh and start.sh: starts what the parts need on this machine.
+# Source it; every function is safe to call when the service already runs.
+
+export MONO_IOMAP=all
+ROOT="$(cd "$(dirname "${BASH_SOURCE[0]}")/.." && pwd)"
+OUT="$ROOT/out"
+mkdir -p "$OUT"
+
+# MariaDB on 127.0.0.1:3306.
+start_mariadb() {
+  if mysqladmin --protocol=socket -uroot status >/dev/null 2>&1; then return; fi
+  service mariadb start >/dev/null 2>&1 || (mysqld_safe --user=mysql --bind-address=127.0.0.1 >/dev/null 2>&1 &)
+  for _ in $(seq 1 60); do
+    mysqladmin --protocol=socket -uroot status >/dev/null 2>&1 && return
+    sleep 1
+  done
+  echo "MariaDB did not start" >&2; return 1
+}
+
+# make_database NAME USER PASSWORD: the database and a user with every right on it.
+make_database() {
+  mysql --protocol=socket -uroot <<SQL
+CREATE DATABASE IF NOT EXISTS \`$1\`;
+CREATE USER IF NOT EXISTS '$2'@'%' IDENTIFIED BY '$3';
+CREATE USER IF NOT EXISTS '$2'@'localhost' IDENTIFIED BY '$3';
+GRANT ALL ON \`$1\`.* TO '$2'@'%';
+GRANT ALL ON \`$1\`.* TO '$2'@'localhost';
+SQL
+}
+
+# make_dsn NAME DATABASE: an ODBC data source through the MariaDB ODBC driver,
+# in a user file that unixODBC reads through ODBCINI.
+make_dsn() {
+  local driver
+  driver=$(dpkg -L odbc-mariadb | grep -m1 'libmaodbc.so$')
+  export ODBCINI="$OUT/odbc.ini"
+  touch "$ODBCINI"
+  if ! grep -q "^\[$1\]" "$ODBCINI"; then
+    printf '[%s]\nDriver = %s\nServer = 127.0.0.1\nPort = 3306\nDatabase = %s\n\n' "$1" "$driver" "$2" >> "$ODBCINI"
+  fi
+}

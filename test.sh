@@ -1,0 +1,24 @@
+#!/usr/bin/env bash
+# Builds every part and runs every test assembly under mono with xunit's console runner.
+# Ends with "N passed, N failed"; exits non-zero when a test fails.
+set -euo pipefail
+source "$(dirname "$0")/scripts/services.sh"
+cd "$ROOT"
+
+start_mariadb
+make_database peldalin_test peldalin_test peldalin_test
+make_dsn peldalin_test peldalin_test
+
+dotnet build All.slnx -c Release -nologo -v q
+runner="$(ls -d "${NUGET_PACKAGES:-$HOME/.nuget/packages}"/xunit.runner.console/2.9.3/tools/net472)/xunit.console.exe"
+assemblies=(tests/*/bin/Release/net48/*.Tests.dll)
+status=0
+mono "$runner" "${assemblies[@]}" -xml "$OUT/tests.xml" || status=$?
+python3 - "$OUT/tests.xml" <<'PY'
+import sys, xml.etree.ElementTree as ET
+asm = ET.parse(sys.argv[1]).getroot().findall("assembly")
+passed = sum(int(a.get("passed", 0)) for a in asm)
+failed = sum(int(a.get("failed", 0)) + int(a.get("errors", 0)) for a in asm)
+print(f"{passed} passed, {failed} failed")
+PY
+exit $status
