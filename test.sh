@@ -10,6 +10,7 @@ make_database peldalin_test peldalin_test peldalin_test
 make_dsn peldalin_test peldalin_test
 
 dotnet build All.slnx -c Release -nologo -v q
+start_stand_in stubs/DmvService/bin/Release/net48/DmvService.exe 8765
 runner="$(ls -d "${NUGET_PACKAGES:-$HOME/.nuget/packages}"/xunit.runner.console/2.9.3/tools/net472)/xunit.console.exe"
 assemblies=(tests/*/bin/Release/net48/*.Tests.dll)
 status=0

@@ -39,3 +39,17 @@ make_dsn() {
     printf '[%s]\nDriver = %s\nServer = 127.0.0.1\nPort = 3306\nDatabase = %s\n\n' "$1" "$driver" "$2" >> "$ODBCINI"
   fi
 }
+
+# start_stand_in EXE PORT: runs a built stand-in on 127.0.0.1:PORT unless something answers there.
+# It runs until this shell exits.
+start_stand_in() {
+  if (exec 3<>"/dev/tcp/127.0.0.1/$2") 2>/dev/null; then return; fi
+  mono "$ROOT/$1" "$2" > "$OUT/$(basename "$1" .exe).log" 2>&1 &
+  STAND_INS="${STAND_INS:-} $!"
+  trap 'kill $STAND_INS 2>/dev/null' EXIT
+  for _ in $(seq 1 30); do
+    (exec 3<>"/dev/tcp/127.0.0.1/$2") 2>/dev/null && return
+    sleep 0.5
+  done
+  echo "$1 did not start" >&2; return 1
+}

@@ -7,8 +7,6 @@ using System.Runtime.Serialization.Json;
 
 using AlvaRen;
 
-using AlvaRen.Database;
-using AlvaRen.Support;
 using AlvaRen.Objects;
 
 

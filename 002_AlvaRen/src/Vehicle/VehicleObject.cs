@@ -6,8 +6,6 @@ using System.Data.SqlClient;
 using System.Runtime.Serialization.Json;
 
  
-using AlvaRen.Database;
-using AlvaRen.Support;
 using AlvaRen.Objects;
 
 

@@ -163,7 +163,7 @@ namespace AlvaRen.Lookups.Vehicle
                     vehicleObj.CancelReasonCode = ConvertToString(ds, "Vehicle", 0, "CancelReasonCode");
                     vehicleObj.DealerLicenseNumber = ConvertToString(ds, "Vehicle", 0, "DealerLicenseNumber");
                     vehicleObj.TitleStatusDate = ConvertToString(ds, "Vehicle", 0, "TitleStatusDate");
-                    vehicleObj.IssueDate = ConvertToString(ds, "Vehicle", 0, "");
+                    vehicleObj.IssueDate = ConvertToString(ds, "Vehicle", 0, "IssueDate");
                     vehicleObj.CurrentTitleState = ConvertToString(ds, "Vehicle", 0, "CurrentTitleState");
                     vehicleObj.FastTitleFlag = ConvertToString(ds, "Vehicle", 0, "FastTitleFlag");
                     vehicleObj.PreviousTitleIssueDate = ConvertToString(ds, "Vehicle", 0, "PreviousTitleIssueDate");
@@ -180,7 +180,7 @@ namespace AlvaRen.Lookups.Vehicle
                     vehicleObj.OdometerMileage = ConvertToString(ds, "Vehicle", 0, "OdometerMileage");
                     vehicleObj.OdometerStatusType = ConvertToString(ds, "Vehicle", 0, "OdometerStatusType");
                     vehicleObj.OdometerUnitOfMeasurement = ConvertToString(ds, "Vehicle", 0, "OdometerUnitOfMeasurement");
-                    vehicleObj.OdometerDate = ConvertToString(ds, "OdometerDate", 0, "");
+                    vehicleObj.OdometerDate = ConvertToString(ds, "Vehicle", 0, "OdometerDate");
                     vehicleObj.NetWeight = ConvertToString(ds, "Vehicle", 0, "NetWeight");
                     vehicleObj.GrossVehicleWeight = ConvertToString(ds, "Vehicle", 0, "GrossVehicleWeight");
                     vehicleObj.NumberOfSeats = ConvertToString(ds, "Vehicle", 0, "NumberOfSeats");
@@ -222,10 +222,10 @@ namespace AlvaRen.Lookups.Vehicle
                     for (int i = 0; i < ownerCount; i++)
                     {
                         ownerArray[i] = new CustomerObject();
-                        ownerArray[i].CustomerNumber = ConvertToString(ds, "VehicleOwner", 0, "CustomerNumber");
-                        ownerArray[i].VehicleNumber = ConvertToString(ds, "VehicleOwner", 0, "VehicleNumber");
-                        ownerArray[i].JointOwnershipNumber = ConvertToString(ds, "VehicleOwner", 0, "JointOwnershipNumber");
-                        ownerArray[i].JointOwnershipTypeCode = ConvertToString(ds, "VehicleOwner", 0, "JointOwnershipTypeCode");
+                        ownerArray[i].CustomerNumber = ConvertToString(ds, "VehicleOwner", i, "CustomerNumber");
+                        ownerArray[i].VehicleNumber = ConvertToString(ds, "VehicleOwner", i, "VehicleNumber");
+                        ownerArray[i].JointOwnershipNumber = ConvertToString(ds, "VehicleOwner", i, "JointOwnershipNumber");
+                        ownerArray[i].JointOwnershipTypeCode = ConvertToString(ds, "VehicleOwner", i, "JointOwnershipTypeCode");
 
 
                         // Owner details are read from the Customer row at the shared cursor, so
@@ -386,7 +386,7 @@ namespace AlvaRen.Lookups.Vehicle
                             lienCustomer[x].ResidentialZipPlus = ConvertToString(ds, "Customer", customerid, "ResidentialZipPlus");
                             lienCustomer[x].ResidentialForeignPostalCode = ConvertToString(ds, "Customer", customerid, "ResidentialForeignPostalCode");
 
-                            int numberOfStops = getRowCount(ds, "CustomerStop" + stopid.ToString());
+                            int numberOfStops = getRowCount(ds, "CustomerStops" + stopid.ToString());
 
                             StopObject[] stopsArray = new StopObject[numberOfStops];
 
