@@ -53,3 +53,11 @@ start_stand_in() {
   done
   echo "$1 did not start" >&2; return 1
 }
+
+# CUPS with the cups-pdf queue "PDF" as the default printer (Mono lists no printer without one).
+start_printer() {
+  lpstat -r >/dev/null 2>&1 || service cups start >/dev/null 2>&1 || (cupsd >/dev/null 2>&1)
+  for _ in $(seq 1 20); do lpstat -r >/dev/null 2>&1 && break; sleep 0.5; done
+  lpstat -p PDF >/dev/null 2>&1 || lpadmin -p PDF -E -v cups-pdf:/ -m lsb/usr/cups-pdf/CUPS-PDF_opt.ppd 2>/dev/null
+  lpadmin -d PDF
+}

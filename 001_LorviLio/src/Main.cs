@@ -2,29 +2,27 @@ using System;
 using System.Windows.Forms;
 using LorviLio.CylaNixLookup;
 using PeldaLin;
-using PeldaLin.Providers;
-using PeldaLin.Types;
 using TCPrint;
-using TCSecurity;
 
 namespace LorviLio
 {
 	public partial class Main
 	{
-		public static  IData      dataObject     = null;
+		public static  PeldaLinHelper dataObject  = null;
 		public static  StoreLocation storeLocation = null;
 		public static  frmMain    mainForm       = null;
 		public static  string     AppVersion     = String.Empty;
 
-		public static DBLoginInfo GetDataLogin()
+		public static PeldaLinHelper.eLoginInfo GetDataLogin()
 		{
-			DBLoginInfo login = new DBLoginInfo();
+			PeldaLinHelper.eLoginInfo login = new PeldaLinHelper.eLoginInfo();
 
-			login.ServerIP     = "dbserver.example";
-			login.Port         = "3050";
-			login.User         = "<DB_USER>";
-			login.Password     = "<DB_PASSWORD>";
-			login.DatabaseName = "C:\\DATA\\TOWING.FDB";
+			login.DatabaseType = PeldaLinHelper.eDataBaseType.MYSQL;
+			login.Server       = Properties.Settings.Default.DatabaseServer;
+			login.ServerPort   = int.Parse(Properties.Settings.Default.DatabasePort);
+			login.UserName     = Properties.Settings.Default.DatabaseUser;
+			login.Password     = Properties.Settings.Default.DatabasePassword;
+			login.Database     = Properties.Settings.Default.DatabaseName;
 
 			return login;
 		}

@@ -294,7 +294,7 @@ namespace LorviLio
             {
                 if (this.letter != null)
                 {
-                    if (this.letter.mailSendType == Letter.MailSendTypes.SELRATOSend)
+                    if (this.letter.mailSendType == Letter.MailSendTypes.DSSALSend)
                     {
                         DialogResult d = DialogResult.No;
 

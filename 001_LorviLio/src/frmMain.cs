@@ -5,8 +5,6 @@ using DevComponents.DotNetBar;
 using DevComponents.DotNetBar.Metro;
 using LorviLio.CylaNixLookup;
 using PeldaLin;
-using PeldaLin.Support;
-using PeldaLin.Types;
 
 namespace LorviLio
 {

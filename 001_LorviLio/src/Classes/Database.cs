@@ -278,7 +278,7 @@ namespace LorviLio.Classes
 
                     switch (data.LoginInfo.DatabaseType)
                     {
-                        case PeldaLinHelper.eDataBaseType.mySQL:
+                        case PeldaLinHelper.eDataBaseType.MYSQL:
                             fieldname = fieldname.Replace("[", "");
                             fieldname = fieldname.Replace("]", "");
                             fieldtype = fieldtype.Replace("[", "");
@@ -294,7 +294,7 @@ namespace LorviLio.Classes
                     {
                         switch (data.LoginInfo.DatabaseType)
                         {
-                            case PeldaLinHelper.eDataBaseType.mySQL:
+                            case PeldaLinHelper.eDataBaseType.MYSQL:
                                 sql = "CREATE TABLE " + TableName + " (" + fieldname + " " + fieldtype + fieldlength + " " + fieldnull + ")";
                                 break;
                         }
@@ -317,7 +317,7 @@ namespace LorviLio.Classes
                     {
                         switch (data.LoginInfo.DatabaseType)
                         {
-                            case PeldaLinHelper.eDataBaseType.mySQL:
+                            case PeldaLinHelper.eDataBaseType.MYSQL:
                                 fielddefault = fielddefault.Replace("(", "");
                                 fielddefault = fielddefault.Replace(")", "");
                                 if (fieldtype.Contains("date"))
@@ -405,7 +405,7 @@ namespace LorviLio.Classes
                             fieldname = fieldname.Replace("]", "");
                             switch (data.LoginInfo.DatabaseType)
                             {
-                                case PeldaLinHelper.eDataBaseType.mySQL:
+                                case PeldaLinHelper.eDataBaseType.MYSQL:
                                     fielddefault = fielddefault.Replace("(", "");
                                     fielddefault = fielddefault.Replace(")", "");
                                     if (fieldtype.Contains("date"))
@@ -508,7 +508,7 @@ namespace LorviLio.Classes
                 // For MariaDB the statement ends before "GO". Otherwise it ends before "WITH",
                 // which drops that clause and everything after it, and " ON [PRIMARY]" is appended
                 // when run. A non-MariaDB statement without WITH makes Substring throw.
-                if (data.LoginInfo.DatabaseType == PeldaLinHelper.eDataBaseType.MariaDB)
+                if (data.LoginInfo.DatabaseType == PeldaLinHelper.eDataBaseType.MYSQL)
                     endPos = strText.IndexOf("GO") - 1;
                 else
                     endPos = strText.IndexOf("WITH");
@@ -523,7 +523,7 @@ namespace LorviLio.Classes
             for (int i = 0; i <= createIndexes.GetUpperBound(0); i++)
             {
                 bool success = false;
-                if (data.LoginInfo.DatabaseType == PeldaLinHelper.eDataBaseType.MariaDB)
+                if (data.LoginInfo.DatabaseType == PeldaLinHelper.eDataBaseType.MYSQL)
                     success = data.ExecuteNonQuery(data.GetConnectionString(), createIndexes[i]);
                 else
                     success = data.ExecuteNonQuery(data.GetConnectionString(), createIndexes[i] + " ON [PRIMARY]");
@@ -555,7 +555,7 @@ namespace LorviLio.Classes
                 int startPos = strText.IndexOf(createIndex);
                 strText = strText.Substring(startPos).Trim();
 
-                if (data.LoginInfo.DatabaseType == PeldaLinHelper.eDataBaseType.MariaDB)
+                if (data.LoginInfo.DatabaseType == PeldaLinHelper.eDataBaseType.MYSQL)
                     endPos = strText.IndexOf("GO") - 1;
                 else
                     endPos = strText.IndexOf("WITH");
@@ -570,7 +570,7 @@ namespace LorviLio.Classes
             for (int i = 0; i <= createIndexes.GetUpperBound(0); i++)
             {
                 bool success = false;
-                if (data.LoginInfo.DatabaseType == PeldaLinHelper.eDataBaseType.MariaDB)
+                if (data.LoginInfo.DatabaseType == PeldaLinHelper.eDataBaseType.MYSQL)
                     success = data.ExecuteNonQuery(data.GetConnectionString(), createIndexes[i]);
                 else
                     success = data.ExecuteNonQuery(data.GetConnectionString(), createIndexes[i] + " ON [PRIMARY]");
