@@ -8,6 +8,8 @@ cd "$ROOT"
 start_mariadb
 make_database peldalin_test peldalin_test peldalin_test
 make_dsn peldalin_test peldalin_test
+make_database lorvilio_test lorvilio_test lorvilio_test
+start_printer
 
 dotnet build All.slnx -c Release -nologo -v q
 start_stand_in stubs/DmvService/bin/Release/net48/DmvService.exe 8765

@@ -1,7 +1,6 @@
 using System;
 using System.Globalization;
 using System.IO;
-using System.Windows.Forms;
 using PeldaLin;
 using TCPrint;
 
@@ -113,7 +112,7 @@ namespace LorviLio
 		public static bool printCertifiedLetter(Vehicle vehicle)
 		{
 			TCPrintHelper print = new TCPrintHelper();
-			print.ReportPath = Path.Combine(Application.StartupPath, "Reports", "CertifiedLetter.rpt");
+			print.ReportPath = Path.Combine(AppDomain.CurrentDomain.BaseDirectory, "Reports", "CertifiedLetter.rpt");
 			print.Printer = new TCPrintHelper.PrinterInfo() { PrinterName = new System.Drawing.Printing.PrinterSettings().PrinterName };
 
 			int printed = 0;

@@ -341,8 +341,8 @@ namespace LorviLio
 				string strSQLStatement = "INSERT INTO Vehicles (id,VIN,Year,Make,Model,PickupDate,LocationID,TowedFrom,AuctionLocation,AuctionDate,AuctionTime,TowCharge,StorageFee,AdminFee,RecoveryFee,LookedUp)" 
 										+"VALUES ('" +  Main.rq(strUID)  +"','"  
 										+Main.rq(VIN)  +"','" +  Main.rq(Year)  +"','" 
-										+Main.rq(Make)  +"','" +  Main.rq(Model)  +"','" +  datePickedUp  +"','"+ Main.rq(LocationID) +"','" 
-										+Main.rq(TowedFrom)  +"','" +  Main.rq(AuctionLocation)  +"','" +  AuctionDate.Date  +"','" 
+										+Main.rq(Make)  +"','" +  Main.rq(Model)  +"','" +  Main.GetValidDateFromDate(datePickedUp)  +"','"+ Main.rq(LocationID) +"','" 
+										+Main.rq(TowedFrom)  +"','" +  Main.rq(AuctionLocation)  +"','" +  Main.GetValidDateFromDate(AuctionDate.Date)  +"','" 
 										+AuctionTime.TimeOfDay  +"','" +  TowCharge  +"','" +  StorageFee  +"','" +  AdminFee 
 										+"','" +  RecoveryFee +"'," +  Main.CBoolToInt(LookedUp)+ ")" ;
 
@@ -370,8 +370,8 @@ namespace LorviLio
 
 				string strSQLStatement = "UPDATE Vehicles SET VIN = '"+ Main.rq(VIN)
 										+"',Year = '" +  Main.rq(Year) +"',Make = '" + Main.rq(Make) 
-										+"',Model = '" + Main.rq(Model) +"',PickupDate = '" + datePickedUp + "',LocationID = '"+ Main.rq(LocationID)
-										+"',TowedFrom = '" + Main.rq(TowedFrom) +"',AuctionLocation = '" + Main.rq(AuctionLocation) + "',AuctionDate = '" + AuctionDate.Date 
+										+"',Model = '" + Main.rq(Model) +"',PickupDate = '" + Main.GetValidDateFromDate(datePickedUp) + "',LocationID = '"+ Main.rq(LocationID)
+										+"',TowedFrom = '" + Main.rq(TowedFrom) +"',AuctionLocation = '" + Main.rq(AuctionLocation) + "',AuctionDate = '" + Main.GetValidDateFromDate(AuctionDate.Date) 
 										+"',AuctionTime = '" + AuctionTime.TimeOfDay + "',TowCharge = '" +  TowCharge +"',StorageFee = '" + StorageFee + "',AdminFee = '" + AdminFee
 										+"',RecoveryFee = '" + RecoveryFee +"',LookedUp = " +  Main.CBoolToInt(LookedUp) +",Active = "+ Main.CBoolToInt(Active);
 
