@@ -135,8 +135,8 @@ namespace LorviLio
 				(first + " " + last).Trim(), address1, address2, city, state, zip,
 				vehicle.VIN, vehicle.Year, vehicle.Make, vehicle.Model, vehicle.datePickedUp.ToShortDateString(), vehicle.TowedFrom,
 				vehicle.AuctionLocation, vehicle.AuctionDate.ToShortDateString(), vehicle.AuctionTime.ToShortTimeString(),
-				vehicle.TowCharge.ToString("C"), vehicle.StorageFee.ToString("C"), store.StoragePerDay.ToString("C"),
-				vehicle.AdminFee.ToString("C"), vehicle.RecoveryFee.ToString("C") };
+				vehicle.TowCharge.ToString("F2"), vehicle.StorageFee.ToString("F2"), store.StoragePerDay.ToString("F2"),
+				vehicle.AdminFee.ToString("F2"), vehicle.RecoveryFee.ToString("F2") };
 			print.PrintReport(false, letterParameters, values);
 			return 1;
 		}

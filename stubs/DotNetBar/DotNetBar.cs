@@ -293,6 +293,7 @@ namespace DevComponents.DotNetBar.Controls
                 selected = value;
                 foreach (Control page in Controls)
                     page.Visible = page == value;
+                PerformLayout();
             }
         }
 
@@ -310,9 +311,16 @@ namespace DevComponents.DotNetBar.Controls
 
         protected override void OnControlAdded(ControlEventArgs e)
         {
-            e.Control.Dock = DockStyle.Fill;
             e.Control.Visible = e.Control == selected;
             base.OnControlAdded(e);
+        }
+
+        /// <summary>The shown page fills the slider, wherever the designer placed it.</summary>
+        protected override void OnLayout(LayoutEventArgs e)
+        {
+            base.OnLayout(e);
+            if (selected != null)
+                selected.Bounds = ClientRectangle;
         }
     }
 }
