@@ -12,6 +12,7 @@ start_printer
 dotnet build All.slnx -c Release -nologo -v q
 app="$ROOT/001_LorviLio/src/bin/Release/net48"
 start_stand_in stubs/DmvService/bin/Release/net48/DmvService.exe 8765
+start_stand_in stubs/CylaNixService/bin/Release/net48/CylaNixService.exe 8766
 
 run() {
   if [ -n "${DISPLAY:-}" ]; then mono "$app/LorviLio.exe" "$@"

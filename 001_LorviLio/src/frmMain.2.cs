@@ -451,7 +451,7 @@ namespace LorviLio
 			try {
 				int i = 0;
 				for (int j=0; j<=addresses.GetUpperBound(0); j++) {
-					if (newAddress.ToLower() == addresses[j].ToLower())
+					if (addresses[j] != null && newAddress.ToLower() == addresses[j].ToLower())
 						i++;
 				}
 				if (i >= 1)
