@@ -214,9 +214,10 @@ namespace DevComponents.Editors.DateTimeAdv
             }
         }
 
+        /// <summary>The value as shown, whether or not the control has been shown yet.</summary>
         public override string Text
         {
-            get { return empty ? "" : base.Text; }
+            get { return empty ? "" : format == DateTimePickerFormat.Time ? base.Value.ToLongTimeString() : base.Value.ToShortDateString(); }
             set { base.Text = value; }
         }
 
