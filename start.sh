@@ -6,6 +6,7 @@ set -euo pipefail
 source "$(dirname "$0")/scripts/services.sh"
 cd "$ROOT"
 
+bash scripts/install.sh
 start_mariadb
 make_database lorvilio lorvilio lorvilio
 start_printer

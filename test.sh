@@ -5,6 +5,7 @@ set -euo pipefail
 source "$(dirname "$0")/scripts/services.sh"
 cd "$ROOT"
 
+bash scripts/install.sh
 start_mariadb
 make_database peldalin_test peldalin_test peldalin_test
 make_dsn peldalin_test peldalin_test
