@@ -115,12 +115,13 @@ namespace LorviLio
 			print.ReportPath = Path.Combine(AppDomain.CurrentDomain.BaseDirectory, "Reports", "CertifiedLetter.rpt");
 			print.Printer = new TCPrintHelper.PrinterInfo() { PrinterName = new System.Drawing.Printing.PrinterSettings().PrinterName };
 
-			int printed = 0;
-			foreach (Owner o in vehicle.owners ?? new Owner[0])
-				printed += printLetterTo(print, vehicle, o.FirstName, o.LastName, o.Address1, o.Address2, o.City, o.State, o.Zip);
-			foreach (LienHolder l in vehicle.lienholders ?? new LienHolder[0])
-				printed += printLetterTo(print, vehicle, l.FirstName, l.LastName, l.Address1, l.Address2, l.City, l.State, l.Zip);
-			return printed > 0;
+			Owner[] owners = vehicle.owners ?? new Owner[0];
+			LienHolder[] lienHolders = vehicle.lienholders ?? new LienHolder[0];
+			foreach (Owner o in owners)
+				printLetterTo(print, vehicle, o.FirstName, o.LastName, o.Address1, o.Address2, o.City, o.State, o.Zip);
+			foreach (LienHolder l in lienHolders)
+				printLetterTo(print, vehicle, l.FirstName, l.LastName, l.Address1, l.Address2, l.City, l.State, l.Zip);
+			return owners.Length + lienHolders.Length > 0;
 		}
 
 		private static readonly string[] letterParameters = { "CompanyName", "CompanyAddress", "CompanyCity", "CompanyState", "CompanyZip", "CompanyPhone",
@@ -128,7 +129,7 @@ namespace LorviLio
 			"VIN", "Year", "Make", "Model", "PickupDate", "TowedFrom", "AuctionLocation", "AuctionDate", "AuctionTime",
 			"TowCharge", "StorageFee", "StoragePerDay", "AdminFee", "RecoveryFee" };
 
-		private static int printLetterTo(TCPrintHelper print, Vehicle vehicle, string first, string last, string address1, string address2, string city, string state, string zip)
+		private static void printLetterTo(TCPrintHelper print, Vehicle vehicle, string first, string last, string address1, string address2, string city, string state, string zip)
 		{
 			StoreLocation store = storeLocation;
 			string[] values = { store.CompanyName, store.Address, store.City, store.State, store.Zip, store.Phone,
@@ -138,7 +139,6 @@ namespace LorviLio
 				vehicle.TowCharge.ToString("F2"), vehicle.StorageFee.ToString("F2"), store.StoragePerDay.ToString("F2"),
 				vehicle.AdminFee.ToString("F2"), vehicle.RecoveryFee.ToString("F2") };
 			print.PrintReport(false, letterParameters, values);
-			return 1;
 		}
 	}
 }
