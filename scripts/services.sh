@@ -56,8 +56,9 @@ start_stand_in() {
 
 # CUPS with the cups-pdf queue "PDF" as the default printer (Mono lists no printer without one).
 start_printer() {
-  lpstat -r >/dev/null 2>&1 || service cups start >/dev/null 2>&1 || (cupsd >/dev/null 2>&1)
-  for _ in $(seq 1 20); do lpstat -r >/dev/null 2>&1 && break; sleep 0.5; done
+  # lpstat -r exits 0 either way: its words tell whether the scheduler runs.
+  lpstat -r 2>/dev/null | grep -q 'is running' || service cups start >/dev/null 2>&1 || (cupsd >/dev/null 2>&1)
+  for _ in $(seq 1 20); do lpstat -r 2>/dev/null | grep -q 'is running' && break; sleep 0.5; done
   lpstat -p PDF >/dev/null 2>&1 || lpadmin -p PDF -E -v cups-pdf:/ -m lsb/usr/cups-pdf/CUPS-PDF_opt.ppd 2>/dev/null
   lpadmin -d PDF
 }
