@@ -2,6 +2,9 @@
 # Source it; every function is safe to call when the service already runs.
 
 export MONO_IOMAP=all
+# Mono's X input method reads the keys SendKeys makes and at times crashes on them (libX11's
+# _XimLocalUtf8LookupString); without it Mono reads keys with XLookupString.
+export MONO_WINFORMS_XIM_STYLE=disabled
 ROOT="$(cd "$(dirname "${BASH_SOURCE[0]}")/.." && pwd)"
 OUT="$ROOT/out"
 mkdir -p "$OUT"
@@ -52,6 +55,15 @@ start_stand_in() {
     sleep 0.5
   done
   echo "$1 did not start" >&2; return 1
+}
+
+# start_window_manager: openbox on $DISPLAY, stopped with the stand-ins; where a window manager
+# runs already, openbox leaves it and ends. Mono's SendKeys (the date boxes' drop-down button
+# in LorviLio) reaches only a window that a window manager made active.
+start_window_manager() {
+  openbox >/dev/null 2>&1 &
+  STAND_INS="${STAND_INS:-} $!"
+  trap 'kill $STAND_INS 2>/dev/null' EXIT
 }
 
 # CUPS with the cups-pdf queue "PDF" as the default printer (Mono lists no printer without one).

@@ -2,7 +2,8 @@
 // It holds the controls and members that LorviLio's frmMain uses, as working WinForms controls:
 // TextBoxX is a TextBox with up to two buttons, DateTimeInput a date/time picker that can be
 // empty, DoubleInput a number box, PageSlider shows one page at a time, SuperTooltip shows its
-// text on hover. Members that only style a control keep their value and do nothing else.
+// text on hover. A DateTimeInput's drop-down button shortcut (Alt+Down) opens a calendar or a
+// list of times. Members that only style a control keep their value and do nothing else.
 using System;
 using System.ComponentModel;
 using System.Drawing;
@@ -158,13 +159,16 @@ namespace DevComponents.Editors.DateTimeAdv
 
     /// <summary>
     /// Edits a date or a time. It can hold no value: then Text is "" and Value is DateTime.MinValue.
-    /// ResetValue empties it; setting a Value or picking one fills it.
+    /// ResetValue empties it; setting a Value, or picking one from the drop-down that the drop-down
+    /// button's shortcut opens, fills it; the keys change the parts of a filled input.
     /// </summary>
     public class DateTimeInput : DateTimePicker, ISupportInitialize
     {
         private bool empty = true;
         private DateTimePickerFormat format = DateTimePickerFormat.Short;
         private bool setting;
+        private bool sentAlt;
+        private ToolStripDropDown dropDown;
 
         public DateTimeInput()
         {
@@ -245,6 +249,55 @@ namespace DevComponents.Editors.DateTimeAdv
                 base.Format = format;
             }
             base.OnValueChanged(e);
+        }
+
+        /// <summary>
+        /// The drop-down button's shortcut opens the drop-down. Mono's SendKeys gives Alt no key
+        /// code, so the form's SendKeys("%{DOWN}") arrives as a key None, then a plain Down.
+        /// </summary>
+        protected override bool ProcessCmdKey(ref Message msg, Keys keyData)
+        {
+            bool altDown = keyData == (Keys.Alt | Keys.Down) || (sentAlt && keyData == Keys.Down);
+            sentAlt = keyData == Keys.None;
+            if (altDown && ButtonDropDown.Visible && ButtonDropDown.Shortcut == eShortcut.AltDown)
+            {
+                ShowDropDown();
+                return true;
+            }
+            return base.ProcessCmdKey(ref msg, keyData);
+        }
+
+        /// <summary>
+        /// Opens a calendar (DateSelector) or a list of times in quarter hours (TimeSelector) below
+        /// the input; a date or time clicked there fills the input and keeps the other part of its value.
+        /// </summary>
+        private void ShowDropDown()
+        {
+            DateTime current = empty ? DateTime.Today : base.Value;
+            // The last drop-down goes when the next opens: Mono's message loop still reads it after Closed.
+            dropDown?.Dispose();
+            dropDown = new ToolStripDropDown { Padding = Padding.Empty };
+            Action<DateTime> pick = value => { Value = value; dropDown.Close(); Focus(); };
+            Control selector;
+            if (DateTimeSelectorVisibility == eDateTimeSelectorVisibility.TimeSelector)
+            {
+                var times = new ListBox { Font = Font, IntegralHeight = false };
+                times.Size = new Size(Width, times.ItemHeight * 8);
+                for (int minutes = 0; minutes < 24 * 60; minutes += 15)
+                    times.Items.Add(DateTime.Today.AddMinutes(minutes).ToShortTimeString());
+                times.SelectedIndex = (int)current.TimeOfDay.TotalMinutes / 15;
+                times.Click += (s, e) => pick(current.Date.AddMinutes(times.SelectedIndex * 15));
+                selector = times;
+            }
+            else
+            {
+                var calendar = new MonthCalendar { Font = Font, MaxSelectionCount = 1, SelectionStart = current.Date };
+                calendar.DateSelected += (s, e) => pick(e.Start.Date + current.TimeOfDay);
+                selector = calendar;
+            }
+            dropDown.Items.Add(new ToolStripControlHost(selector) { Padding = Padding.Empty, AutoSize = false, Size = selector.Size });
+            dropDown.Show(this, 0, Height);
+            selector.Focus();
         }
 
         public void BeginInit() { }
