@@ -368,9 +368,8 @@ Public Class PeldaLinHelper
     End Function
 
     ''' <summary>
-    ''' The connection stays open after returning because the reader needs it; nothing in this
-    ''' method closes it once the reader is done. On failure it returns Nothing, with the error
-    ''' in LastDataError.
+    ''' The connection stays open after returning because the reader needs it; closing the
+    ''' reader closes it. On failure it returns Nothing, with the error in LastDataError.
     ''' </summary>
     Function ExecuteReader(ByVal connstr As String, ByVal sql As String) As SqlClient.SqlDataReader
         Dim conn As Object = Nothing
@@ -412,7 +411,7 @@ Public Class PeldaLinHelper
                 conn.open()
                 comd.CommandTimeout = intCommandTimeOut
 
-                rdr = comd.ExecuteReader
+                rdr = comd.ExecuteReader(CommandBehavior.CloseConnection)
 
                 Return rdr
 
@@ -590,7 +589,8 @@ Public Class PeldaLinHelper
 
         Catch excp
             ' Failures before the loop, such as opening the connection, land here and return
-            ' False without updating LastDataError.
+            ' False with the error in LastDataError.
+            oLastDataError = New DataError(excp)
             If Not IsNothing(conn) Then
                 If conn.state = ConnectionState.Open Then
                     conn.close()
@@ -664,6 +664,12 @@ Public Class PeldaLinHelper
             excp.HelpLink = sql
             oLastDataError = New DataError(excp)
 
+            If Not IsNothing(comd) Then
+                comd.Dispose()
+            End If
+            If Not IsNothing(conn) Then
+                conn.Dispose()
+            End If
             Return Nothing
         End Try
 
@@ -756,6 +762,12 @@ Public Class PeldaLinHelper
         Catch excp
             excp.HelpLink = sql
             oLastDataError = New DataError(excp)
+            If Not IsNothing(conn) Then
+                conn.Dispose()
+            End If
+            If Not IsNothing(sqlconn) Then
+                sqlconn.Dispose()
+            End If
             Return Nothing
         End Try
 
@@ -851,6 +863,12 @@ Public Class PeldaLinHelper
         Catch excp
             excp.HelpLink = sql
             oLastDataError = New DataError(excp)
+            If Not IsNothing(comd) Then
+                comd.Dispose()
+            End If
+            If Not IsNothing(conn) Then
+                conn.Dispose()
+            End If
             Return False
         End Try
 
@@ -958,7 +976,8 @@ Public Class PeldaLinHelper
 
         Catch excp
             ' Failures in Open, BeginTransaction, syntax conversion or Commit land here and
-            ' return False without updating LastDataError.
+            ' return False with the error in LastDataError.
+            oLastDataError = New DataError(excp)
             If Not IsNothing(conn) Then
 
                 If conn.state = ConnectionState.Open Then
@@ -1199,6 +1218,7 @@ Public Class PeldaLinHelper
             ' it as the database needs.
             dtrData = ExecuteReader(GetConnectionString(), "SELECT TOP 1 * FROM " & TableName)
             dtColumns = dtrData.GetSchemaTable
+            dtrData.Close()
 
 
             intCount = 0

@@ -120,10 +120,10 @@ Public Class SqlServer
             Dim ServiceName As [String] = ""
 
             ''GetEnumerator不见枚举服务器的所有的端实例，直到找到需要获取的实例名，获取其端名称
-            For Each Item As Service In mc.ServerInstances
+            For Each Item As Wmi.ServerInstance In mc.ServerInstances
                 ' This is a partial match. Every instance whose name contains the given text
                 ' overwrites ServiceName, so the last match wins, and an empty instance name
-                ' matches all of them. If nothing matches, ServiceName stays empty.
+                ' matches all of them. If nothing matches, no service is found and False is returned.
                 If Item.Name.Contains(SQLServerInstanceName) Then
                     ServiceName = Item.Name
                 End If
@@ -131,7 +131,11 @@ Public Class SqlServer
 
             ''定义 service 为对应服务
             ''获取 Service with Name=MSSQLSERVER 
-            Dim service As Service = mc.Services(ServiceName)
+            ' The default instance's service bears its name; a named instance's is MSSQL$name.
+            Dim service As Service = mc.Services(If(ServiceName = "MSSQLSERVER", ServiceName, "MSSQL$" & ServiceName))
+            If service Is Nothing Then
+                Return False
+            End If
             ''停止 SqlServer 数据库服务服务
 
             service.Stop()
@@ -143,8 +147,8 @@ Public Class SqlServer
                 service.Refresh()
             End While
 
-            ' Never returns False: either the target state is reached or the exception propagates
-            ' to the caller.
+            ' False only when no instance's service is found: otherwise either the target state is
+            ' reached or the exception propagates to the caller.
             Return True
         Catch ex As Exception
             Throw ex
@@ -166,7 +170,7 @@ Public Class SqlServer
             Dim ServiceName As [String] = ""
 
             ''GetEnumerator不见枚举服务器的所有的端实例，直到找到需要获取的实例名，获取其端名称
-            For Each Item As Service In mc.ServerInstances
+            For Each Item As Wmi.ServerInstance In mc.ServerInstances
                 ' Same partial-name match as in StopSQLServer, so the last match wins.
                 If Item.Name.Contains(SQLServerInstanceName) Then
                     ServiceName = Item.Name
@@ -175,7 +179,11 @@ Public Class SqlServer
 
             ''定义 service 为对应服务
             ''获取 Service with Name=MSSQLSERVER 
-            Dim service As Service = mc.Services(ServiceName)
+            ' The default instance's service bears its name; a named instance's is MSSQL$name.
+            Dim service As Service = mc.Services(If(ServiceName = "MSSQLSERVER", ServiceName, "MSSQL$" & ServiceName))
+            If service Is Nothing Then
+                Return False
+            End If
             ''启动 SqlServer 数据库服务服务
             service.Start()
 
@@ -208,7 +216,7 @@ Public Class SqlServer
             Dim ServiceName As [String] = ""
 
             ''GetEnumerator不见枚举服务器的所有的端实例，直到找到需要获取的实例名，获取其端名称
-            For Each Item As Service In mc.ServerInstances
+            For Each Item As Wmi.ServerInstance In mc.ServerInstances
                 ' Same partial-name match, so the last match wins.
                 If Item.Name.Contains(SQLServerInstanceName) Then
                     ServiceName = Item.Name
@@ -217,7 +225,11 @@ Public Class SqlServer
 
             ''定义 service 为对应服务
             ''获取 Service with Name=MSSQLSERVER 
-            Dim service As Service = mc.Services(ServiceName)
+            ' The default instance's service bears its name; a named instance's is MSSQL$name.
+            Dim service As Service = mc.Services(If(ServiceName = "MSSQLSERVER", ServiceName, "MSSQL$" & ServiceName))
+            If service Is Nothing Then
+                Return False
+            End If
             ''停止 SqlServer 数据库服务服务
             service.Stop()
             ' Start is issued only after the service reports Stopped, so the restart never

@@ -179,6 +179,10 @@ Public Class PeldaLinHelperTests
         Dim data As Byte() = {1, 2, 3, 0, 255}
         Assert.True(CBool(db.ExecuteBinaryInsert(cs, "UPDATE odbc_items SET Body = @Body WHERE Id = 2", "@Body", data)))
         Assert.Equal(data, DirectCast(NewHelper().ExecuteScalar(NewHelper().GetConnectionString(), "SELECT Body FROM odbc_items WHERE Id = 2"), Byte()))
+
+        ' An ODBC error, with its error records, comes back from LastDataError.
+        Assert.False(db.ExecuteNonQuery(cs, "INSERT INTO odbc_missing VALUES (1)"))
+        Assert.IsType(Of Odbc.OdbcException)(db.LastDataError.GetException())
     End Sub
 
     <Fact>
@@ -191,6 +195,12 @@ Public Class PeldaLinHelperTests
         Assert.Equal("broken", back.Message)
         Assert.Equal("SELECT 1", back.HelpLink)
         Assert.Equal(original.ToString(), err.Message)
+
+        ' Bytes of anything but an exception are refused, not rebuilt.
+        Dim ms As New IO.MemoryStream
+        Call New Runtime.Serialization.Formatters.Binary.BinaryFormatter().Serialize(ms, New Collections.Hashtable From {{"key", 1}})
+        Dim foreign As New DataError With {.Data = ms.ToArray()}
+        Assert.Throws(Of Runtime.Serialization.SerializationException)(Function() foreign.GetException())
     End Sub
 
 End Class
