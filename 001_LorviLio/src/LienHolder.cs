@@ -360,9 +360,7 @@ namespace LorviLio
 				{
 					LienHolder lienHolder = new LienHolder(this.data);
 					lienHolder.strUID = dataSet.Tables[0].Rows[0]["id"].ToString();
-					// Number is read as a 16-bit value although the property is an int. A stored
-					// number outside -32768 to 32767 throws OverflowException here.
-					lienHolder.Number = Convert.ToInt16(dataSet.Tables[0].Rows[0]["Number"]);
+					lienHolder.Number = Convert.ToInt32(dataSet.Tables[0].Rows[0]["Number"]);
 					lienHolder.VehicleID = dataSet.Tables[0].Rows[0]["VehicleID"].ToString();
 					lienHolder.FirstName = dataSet.Tables[0].Rows[0]["FirstName"].ToString();
 					lienHolder.LastName = dataSet.Tables[0].Rows[0]["LastName"].ToString();

@@ -48,7 +48,7 @@ namespace LorviLio
 					}
 				}
 			}
-			else
+			if (args == null || !Array.Exists(args, arg => arg.ToUpper().IndexOf("-C") >= 0))
 			{
 				LorviLio.Main.mainForm = new frmMain();
 

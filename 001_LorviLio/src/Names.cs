@@ -225,7 +225,7 @@ namespace LorviLio
 
                     record.strUID = rst.Tables[0].Rows[0]["id"].ToString();
                     record.VehicleID = rst.Tables[0].Rows[0]["VehicleID"].ToString();
-                    record.Number = Convert.ToInt16(rst.Tables[0].Rows[0]["Number"]);
+                    record.Number = Convert.ToInt32(rst.Tables[0].Rows[0]["Number"]);
                     record.FirstName = rst.Tables[0].Rows[0]["FirstName"].ToString();
                     record.LastName = rst.Tables[0].Rows[0]["LastName"].ToString();
                     record.Address1 = rst.Tables[0].Rows[0]["Address1"].ToString();
@@ -340,7 +340,7 @@ namespace LorviLio
                 string SQL = "INSERT INTO Locations (id,AccountNo,CompanyName,Address,City,State,Zip,Phone,Fax,CylaNixPassword,DaysToMail,StoragePerDay)" +
                              "VALUES ('" + Main.rq(strUID) + "','" + Main.rq(AccountNo) + "','" + Main.rq(CompanyName) + "','" + Main.rq(Address) + "'" +
                              ",'" + Main.rq(City) + "','" + Main.rq(State) + "','" + Main.rq(Zip) + "'" +
-                             ",'" + Main.rq(Phone) + "','" + Main.rq(Fax) + "','" + Main.rq(CylaNixPassword) + "'," + DaysToMail + "," + StoragePerDay + ")";
+                             ",'" + Main.rq(Phone) + "','" + Main.rq(Fax) + "','" + Main.rq(CylaNixPassword) + "'," + DaysToMail + "," + StoragePerDay.ToString(System.Globalization.CultureInfo.InvariantCulture) + ")";
 
                 Boolean good = data.ExecuteNonQuery(data.GetConnectionString(), SQL);
 
@@ -359,7 +359,7 @@ namespace LorviLio
             {
                 string SQL = "UPDATE Locations SET AccountNo = '" + Main.rq(AccountNo) + "',CompanyName = '" + Main.rq(CompanyName) + "',Address = '" + Main.rq(Address) + "'" +
                              ",City = '" + Main.rq(City) + "',State = '" + Main.rq(State) + "',Zip = '" + Main.rq(Zip) + "',Phone = '" + Main.rq(Phone) + "'" +
-                             ",Fax = '" + Main.rq(Fax) + "',CylaNixPassword = '" + Main.rq(CylaNixPassword) + "',Active = " + Main.CBoolToInt(Active) + ",DaysToMail = " + DaysToMail + ",StoragePerDay = " + StoragePerDay + " WHERE id = '" + strUID + "'";
+                             ",Fax = '" + Main.rq(Fax) + "',CylaNixPassword = '" + Main.rq(CylaNixPassword) + "',Active = " + Main.CBoolToInt(Active) + ",DaysToMail = " + DaysToMail + ",StoragePerDay = " + StoragePerDay.ToString(System.Globalization.CultureInfo.InvariantCulture) + " WHERE id = '" + strUID + "'";
 
                 Boolean good = data.ExecuteNonQuery(data.GetConnectionString(), SQL);
 
@@ -445,7 +445,7 @@ namespace LorviLio
 
                 for(int i = 0; i < rst.Tables[0].Rows.Count; i++) {
                     results[i] = new StoreLocation(data);
-                    results[i] = getLocation(rst.Tables[0].Rows[i]["id"].ToString());
+                    results[i] = results[i].getLocation(rst.Tables[0].Rows[i]["id"].ToString());
                 }
 
                 return results;

@@ -2,6 +2,7 @@ using System;
 using System.Data;
 using System.Data.Odbc;
 using System.Data.SqlClient;
+using System.Globalization;
 
 namespace LorviLio
 {
@@ -343,8 +344,8 @@ namespace LorviLio
 										+Main.rq(VIN)  +"','" +  Main.rq(Year)  +"','" 
 										+Main.rq(Make)  +"','" +  Main.rq(Model)  +"','" +  Main.GetValidDateFromDate(datePickedUp)  +"','"+ Main.rq(LocationID) +"','" 
 										+Main.rq(TowedFrom)  +"','" +  Main.rq(AuctionLocation)  +"','" +  Main.GetValidDateFromDate(AuctionDate.Date)  +"','" 
-										+AuctionTime.TimeOfDay  +"','" +  TowCharge  +"','" +  StorageFee  +"','" +  AdminFee 
-										+"','" +  RecoveryFee +"'," +  Main.CBoolToInt(LookedUp)+ ")" ;
+										+AuctionTime.TimeOfDay  +"','" +  TowCharge.ToString(CultureInfo.InvariantCulture)  +"','" +  StorageFee.ToString(CultureInfo.InvariantCulture)  +"','" +  AdminFee.ToString(CultureInfo.InvariantCulture) 
+										+"','" +  RecoveryFee.ToString(CultureInfo.InvariantCulture) +"'," +  Main.CBoolToInt(LookedUp)+ ")" ;
 
 				bool bQryStatus = data.ExecuteNonQuery(data.GetConnectionString(), strSQLStatement);
 				
@@ -372,8 +373,8 @@ namespace LorviLio
 										+"',Year = '" +  Main.rq(Year) +"',Make = '" + Main.rq(Make) 
 										+"',Model = '" + Main.rq(Model) +"',PickupDate = '" + Main.GetValidDateFromDate(datePickedUp) + "',LocationID = '"+ Main.rq(LocationID)
 										+"',TowedFrom = '" + Main.rq(TowedFrom) +"',AuctionLocation = '" + Main.rq(AuctionLocation) + "',AuctionDate = '" + Main.GetValidDateFromDate(AuctionDate.Date) 
-										+"',AuctionTime = '" + AuctionTime.TimeOfDay + "',TowCharge = '" +  TowCharge +"',StorageFee = '" + StorageFee + "',AdminFee = '" + AdminFee
-										+"',RecoveryFee = '" + RecoveryFee +"',LookedUp = " +  Main.CBoolToInt(LookedUp) +",Active = "+ Main.CBoolToInt(Active);
+										+"',AuctionTime = '" + AuctionTime.TimeOfDay + "',TowCharge = '" +  TowCharge.ToString(CultureInfo.InvariantCulture) +"',StorageFee = '" + StorageFee.ToString(CultureInfo.InvariantCulture) + "',AdminFee = '" + AdminFee.ToString(CultureInfo.InvariantCulture)
+										+"',RecoveryFee = '" + RecoveryFee.ToString(CultureInfo.InvariantCulture) +"',LookedUp = " +  Main.CBoolToInt(LookedUp) +",Active = "+ Main.CBoolToInt(Active);
 
 				strSQLStatement = strSQLStatement + " WHERE id = '" + Main.rq(strUID) + "'"; 
 
@@ -532,7 +533,7 @@ namespace LorviLio
 				Vehicle[] objVehicles = new Vehicle[0];
 				
 				DataSet Dataset = new DataSet();
-				string strSQLStatement = "SELECT * FROM Vehicles INNER JOIN Letters ON Letters.VehicleID = Vehicles.id WHERE Vehicles.Active = 1 AND Letters.Mailed != 2";
+				string strSQLStatement = "SELECT DISTINCT Vehicles.id FROM Vehicles INNER JOIN Letters ON Letters.VehicleID = Vehicles.id WHERE Vehicles.Active = 1 AND Letters.Mailed != 2";
 				Dataset = data.ExecuteDataset(data.GetConnectionString(), strSQLStatement);
 
 				if (Dataset.Tables[0].Rows.Count > 0)

@@ -33,8 +33,10 @@ namespace LorviLio
                 // sends nothing.
                 int credits = countCreditsRequired();
 				confirm = MessageBox.Show("This process is going to cost you " + credits + " credit(s).\r\n\r\nAre you sure you wish to have Example Mailing Co mail the letter(s) for you?", "Confirm Request", MessageBoxButtons.YesNo, MessageBoxIcon.Question);
-				if (confirm == DialogResult.No)
+				if (confirm == DialogResult.No) {
+					this.Cursor = Cursors.Default;
 					return;
+				}
 				LorviLio.CylaNixLookup.CertifiedLetter m_letter = new LorviLio.CylaNixLookup.CertifiedLetter();
 				m_letter.companyName = Main.storeLocation.CompanyName;
 				m_letter.companyAddress1 = Main.storeLocation.Address;
@@ -355,7 +357,14 @@ namespace LorviLio
 								letter.mailed = Letter.MailedStatus.NotMailed;
 							}
 							letter.confirmationNo = txtLetterConfirmationNo.Text;
-							letter.AddNew();
+							// A letter whose insert failed is dropped, so the next save creates it
+							// with AddNew instead of updating a record that does not exist.
+							try {
+								letter.AddNew();
+							} catch {
+								letter = null;
+								throw;
+							}
 						}
 					}
 					
@@ -434,9 +443,6 @@ namespace LorviLio
 				}
 				return false;
 			} catch (Exception ex) {
-				// Clearing letter makes the next save create a new letter record with AddNew
-				// instead of updating this one.
-				letter = null;
 				MessageBox.Show(ex.ToString());
 				return false;
 			}

@@ -197,6 +197,7 @@ namespace LorviLio
             }
             catch (System.Web.Services.Protocols.SoapException se)
             {
+                this.Cursor = Cursors.Default;
                 // A shortage of credits is recognised only by the word "credits" in the service's
                 // fault message.
                 if (se.Message.Contains("credits"))
@@ -215,6 +216,7 @@ namespace LorviLio
             }
             catch (System.Exception exc)
             {
+                this.Cursor = Cursors.Default;
                 MessageBox.Show(exc.ToString());
             }
         }

@@ -765,7 +765,7 @@ namespace LorviLio
 			this.txtYear.Font = new System.Drawing.Font("Segoe UI", 24f, System.Drawing.FontStyle.Regular, System.Drawing.GraphicsUnit.Point, ((System.Byte)(0)));
 			this.txtYear.ForeColor = System.Drawing.Color.Black;
 			this.txtYear.Location = new System.Drawing.Point(293, 153);
-			this.txtYear.MaxLength = 2;
+			this.txtYear.MaxLength = 4;
 			this.txtYear.Name = "txtYear";
 			this.txtYear.Size = new System.Drawing.Size(490, 50);
 			this.txtYear.TabIndex = 2;

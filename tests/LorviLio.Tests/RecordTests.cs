@@ -78,7 +78,7 @@ public class RecordTests
         var location = new StoreLocation(data) { CompanyName = "North Yard", Address = "9 Elm St", City = "Ocala", State = "FL", Zip = "34470",
             Phone = "555-0101", Fax = "555-0102", AccountNo = "2002", CylaNixPassword = "pw", DaysToMail = 7, StoragePerDay = 12.5 };
         location.AddNew();
-        Assert.Contains(location.getLocations(), l => l.id == location.id);
+        Assert.Equal(new[] { Main.storeLocation.id, location.id }.OrderBy(id => id), location.getLocations().Select(l => l.id).OrderBy(id => id));
 
         location.CompanyName = "North Yard South";
         location.DaysToMail = 14;
@@ -120,13 +120,23 @@ public class RecordTests
         Assert.Equal("O'Brien", Assert.Single(vehicle.owners).LastName);
         Assert.Equal("First Coast Bank", Assert.Single(vehicle.lienholders).FirstName);
         Assert.Equal(Letter.MailedStatus.NotMailed, Assert.Single(vehicle.letters).mailed);
+        var farOwner = new Owner(data) { LocationID = Main.storeLocation.id, VehicleID = saved.id, Number = 40000, LastName = "Far" };
+        farOwner.AddNew();
+        Assert.Equal(40000, new Owner(data).getOwner(farOwner.id).Number);
+        var farLienHolder = new LienHolder(data) { LocationID = Main.storeLocation.id, VehicleID = saved.id, Number = 40000, FirstName = "Far Bank" };
+        farLienHolder.AddNew();
+        Assert.Equal(40000, new LienHolder(data).getLienHolder(farLienHolder.id).Number);
 
         Assert.Contains(new Vehicle(data) { VIN = "%A12345" }.Find(), v => v.id == saved.id);
         Assert.Contains(new Vehicle(data) { Make = "%ord" }.Find(), v => v.id == saved.id);
         Assert.Contains(new Vehicle(data) { Model = "%Ranger" }.Find(), v => v.id == saved.id);
         Assert.Contains(new Vehicle(data) { searchDatePickedUp = "11/20/2026" }.Find(), v => v.id == saved.id);
         Assert.DoesNotContain(new Vehicle(data) { searchDatePickedUp = "11/21/2026" }.Find(), v => v.id == saved.id);
-        Assert.Contains(new Vehicle(data).getAllVehiclesNotMailed(), v => v.id == saved.id);
+        // A vehicle waiting on two letters is listed once.
+        var secondLetter = new Letter(data) { LocationID = Main.storeLocation.id, vehicleID = saved.id, dateToMail = new DateTime(2026, 12, 2), mailed = Letter.MailedStatus.NotMailed };
+        secondLetter.AddNew();
+        Assert.Single(new Vehicle(data).getAllVehiclesNotMailed(), v => v.id == saved.id);
+        secondLetter.Delete(true);
 
         vehicle.Model = "Ranger XL";
         vehicle.datePickedUp = new DateTime(2026, 11, 21);
@@ -144,6 +154,52 @@ public class RecordTests
 
         updated.Delete();
         Assert.DoesNotContain(new Vehicle(data) { VIN = "%A12345" }.Find(), v => v.id == saved.id);
+    }
+
+    [Fact]
+    public void FeesAreSavedWhateverTheCulture()
+    {
+        var culture = System.Threading.Thread.CurrentThread.CurrentCulture;
+        System.Threading.Thread.CurrentThread.CurrentCulture = new System.Globalization.CultureInfo("de-DE");
+        try
+        {
+            var vehicle = SaveVehicle("1G1JC5244T7200001", "Chevrolet", "Cavalier", new DateTime(2026, 11, 3));
+            vehicle.TowCharge = 99.5;
+            vehicle.Update();
+            Assert.Equal(99.5, new Vehicle(data).getVehicle(vehicle.id).TowCharge);
+        }
+        finally
+        {
+            System.Threading.Thread.CurrentThread.CurrentCulture = culture;
+        }
+    }
+
+    [Fact]
+    public void VerifyDatabaseAddsColumnsWithoutDefaultsAndKeepsAScriptItCannotRead()
+    {
+        string script = Path.Combine(LorviLio.Classes.Database.CommonDataPath, "lorvilio.sql");
+        File.WriteAllText(script, "CREATE TABLE [Yards] (\r\n\t[id] [varchar](50) NOT NULL,\r\n\t[Name] [varchar](50) NULL,\r\n\t[OwnerID] [varchar](50) NULL\r\n) ON [PRIMARY]\r\nGO\r\n\r\n" +
+            "CREATE TABLE [Gates] (\r\n\t[id] [varchar](50) NOT NULL,\r\n\t[Code] [varchar](10) NULL\r\n) ON [PRIMARY]\r\nGO\r\n\r\n" +
+            "ALTER TABLE [Yards] ADD CONSTRAINT [FK_Yards_Owners] FOREIGN KEY([OwnerID]) REFERENCES [Owners] ([id])\r\nGO\r\n" +
+            "ALTER TABLE [Yards] ADD CONSTRAINT [DF_Yards_Name] DEFAULT ('') FOR [Name]\r\nGO\r\n");
+        try
+        {
+            new LorviLio.Classes.Database().VerifyDatabase(data);
+            Assert.False(File.Exists(script));
+            Assert.Equal(new[] { "Gates.Code", "Gates.id", "Yards.id", "Yards.Name", "Yards.OwnerID" }, data.ExecuteDataset(data.GetConnectionString(),
+                "SELECT CONCAT(TABLE_NAME, '.', COLUMN_NAME) AS Name FROM information_schema.COLUMNS WHERE TABLE_SCHEMA = DATABASE() AND TABLE_NAME IN ('Yards', 'Gates') ORDER BY 1")
+                .Tables[0].Rows.Cast<System.Data.DataRow>().Select(r => r["Name"].ToString()));
+
+            // A column the parser cannot read stops the update and keeps the script for the next run.
+            File.WriteAllText(script, "CREATE TABLE [Gates] (\r\n\t[id] [varchar](50) NOT NULL,\r\n\t[Note] [text]\r\n) ON [PRIMARY]\r\nGO\r\n");
+            Assert.ThrowsAny<Exception>(() => new LorviLio.Classes.Database().VerifyDatabase(data));
+            Assert.True(File.Exists(script));
+        }
+        finally
+        {
+            File.Delete(script);
+            data.ExecuteNonQuery(data.GetConnectionString(), new[] { "DROP TABLE IF EXISTS Yards", "DROP TABLE IF EXISTS Gates" });
+        }
     }
 
     [Fact]

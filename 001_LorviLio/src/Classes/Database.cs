@@ -30,8 +30,8 @@ namespace LorviLio.Classes
 
         /// <summary>
         /// Order is lorvilio.sql (tables, then nonclustered, then clustered indexes), then
-        /// sp_*.sql, then extrasql.sql. Exceptions from the lorvilio passes are swallowed, and any
-        /// other exception is rethrown.
+        /// sp_*.sql, then extrasql.sql. Any exception is rethrown; one from the lorvilio passes
+        /// leaves lorvilio.sql in place for the next run.
         /// </summary>
         public void VerifyDatabase(PeldaLinHelper data, string StartAt, string EndAt)
         {
@@ -56,15 +56,14 @@ namespace LorviLio.Classes
                         CreateNewIndexes(data, strText);
                         CreateNewClusteredIndexes(data, strText);
                     }
-                    catch (Exception ex)
+                    catch (Exception)
                     {
-                        //do nothing
+                        throw;
                     }
                     //delete file normal
                     string tempFile = Path.Combine(CommonDataPath, "lorvilio.sql");
                     // File.Delete throws on a read-only file, so the attribute is reset first. The
-                    // script is deleted even when a pass threw, so it is not retried on a later
-                    // run.
+                    // script is deleted only when every pass ran.
                     File.SetAttributes(tempFile, FileAttributes.Normal);
                     File.Delete(tempFile);
                 }
@@ -93,9 +92,9 @@ namespace LorviLio.Classes
         }
 
         /// <summary>
-        /// Returns the default expression for a column from the "ALTER TABLE [Table]" lines of
-        /// lorvilio.sql, or null when no line names both the table and the field. The field is
-        /// matched as a substring, and the first matching line wins.
+        /// Returns the default expression for a column from the "ALTER TABLE [Table] ... DEFAULT"
+        /// lines of lorvilio.sql, or null when no such line names both the table and the field.
+        /// The field is matched as a substring, and the first matching line wins.
         /// </summary>
         string GetDefaultFieldValue(string TableName, string FieldName)
         {
@@ -109,9 +108,9 @@ namespace LorviLio.Classes
                 strText = objReader.ReadToEnd();
                 objReader.Close();
 
-                // If the script has no "ALTER TABLE [name]" line for this table, IndexOf gives -1
-                // and Substring throws. The exception leaves CreateNewTables and is swallowed in
-                // VerifyDatabase, so the remaining fields and both index passes are not run.
+                // A table without an "ALTER TABLE [name]" line has no defaults.
+                if (strText.IndexOf(startChar) == -1)
+                    return null;
                 strText = strText.Substring(strText.IndexOf(startChar));
 
                 // The cut runs to the last "GO" in the file, so it can include later tables'
@@ -122,13 +121,13 @@ namespace LorviLio.Classes
                 for (int i = 0; i <= lines.Length - 1; i++)
                 {
                     lines[i] = lines[i].Trim();
-                    if (lines[i].IndexOf(startChar) != -1 & lines[i].IndexOf(FieldName) != -1)
+                    if (lines[i].IndexOf(startChar) != -1 & lines[i].IndexOf(FieldName) != -1 & lines[i].IndexOf("DEFAULT") != -1)
                     {
                         // Worked example: "ALTER TABLE [Orders] ADD CONSTRAINT [DF_Orders_Status]
                         // DEFAULT ((0)) FOR [Status]" yields "(0)", because the cut starts after
                         // the first "(" and stops before the last ")" on the line. "DEFAULT
-                        // (getdate())" yields "getdate()". A matching line without DEFAULT makes
-                        // Substring throw.
+                        // (getdate())" yields "getdate()". A line without DEFAULT, such as a
+                        // foreign key, is passed over.
                         strText = lines[i].Substring(lines[i].IndexOf("DEFAULT"));
                         strText = strText.Substring(strText.IndexOf("(") + 1);
                         strText = strText.Substring(0, strText.LastIndexOf(")"));
@@ -318,7 +317,8 @@ namespace LorviLio.Classes
                         switch (data.LoginInfo.DatabaseType)
                         {
                             case PeldaLinHelper.eDataBaseType.MYSQL:
-                                fielddefault = fielddefault.Replace("(", "");
+                                // A column without a default has none to strip.
+                                fielddefault = (fielddefault ?? "").Replace("(", "");
                                 fielddefault = fielddefault.Replace(")", "");
                                 if (fieldtype.Contains("date"))
                                 {
@@ -604,10 +604,10 @@ namespace LorviLio.Classes
                 objReader.Close();
                 objReader.Dispose();
 
-                // Every "GO" is removed, even inside longer words, and the whole file is sent as
-                // one command, so each file must be valid as a single batch. The file is deleted
+                // Every line holding only "GO" is removed, and the whole file is sent as one
+                // command, so each file must be valid as a single batch. The file is deleted
                 // whether or not it ran.
-                strText = strText.Replace("GO", "");
+                strText = Regex.Replace(strText, "^[ \t]*GO[ \t]*\r?$", "", RegexOptions.Multiline);
                 string[] lines = Regex.Split(strText, "\r\n");
                 bool success = data.ExecuteNonQuery(data.GetConnectionString(), strText);
                 if (!success)
