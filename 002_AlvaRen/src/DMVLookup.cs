@@ -120,6 +120,8 @@ namespace AlvaRen
                     Stream receiveStream = ex.Response.GetResponseStream();
                     StreamReader errorReader = new StreamReader(receiveStream, Encoding.ASCII);
                     String webResponse = errorReader.ReadToEnd();
+                    // Closing the reader closes the error response's stream and frees the connection.
+                    errorReader.Close();
                 }
                 throw ex;
             }

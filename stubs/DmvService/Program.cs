@@ -97,7 +97,7 @@ namespace DmvService
                 new XElement("RecordCount", count),
                 new XElement("Transaction",
                     new XElement("TransactionId", "T" + (++transactions).ToString("D6")),
-                    new XElement("TransactionAmount", 1)));
+                    new XElement("TransactionAmount", "0.50")));
             if (count == 0)
                 reply.Add(new XElement("Error", new XElement("ErrorCode", "404"), new XElement("ErrorText", "No record was found for this search")));
             return reply;
@@ -145,6 +145,7 @@ namespace DmvService
             {
                 // Order matters to AlvaRen: Customer rows go owners, lien holders, registration
                 // owners; Stop tags go owners', lien holders', the vehicle's, registration owners'.
+                // The vehicle's owners are its registration's owners, each in its own group.
                 var r = found[0];
                 var owners = r.Elements("VehicleOwner").ToList();
                 var liens = r.Elements("VehicleLien").ToList();
@@ -167,12 +168,14 @@ namespace DmvService
                 if (registration != null && owners.Count > 0)
                 {
                     reply.Add(new XElement("Registration", registration.Elements(),
-                        new XElement("OwnerCount", 1), new XElement("StopCount", 0)));
-                    reply.Add(new XElement("RegistrationOwners", new XElement("RegistrationOwner",
-                        new XElement("CustomerNumber", Text(owners[0], "CustomerNumber")),
-                        new XElement("RegistrationNumber", Text(registration, "RegistrationNumber")),
-                        new XElement("JointOwnershipNumber", Text(owners[0], "JointOwnershipNumber")))));
-                    reply.Add(Customer(owners[0].Element("Customer"), false));
+                        new XElement("OwnerCount", owners.Count), new XElement("StopCount", 0)));
+                    foreach (var o in owners)
+                        reply.Add(new XElement("RegistrationOwners", new XElement("RegistrationOwner",
+                            new XElement("CustomerNumber", Text(o, "CustomerNumber")),
+                            new XElement("RegistrationNumber", Text(registration, "RegistrationNumber")),
+                            new XElement("JointOwnershipNumber", Text(o, "JointOwnershipNumber")))));
+                    foreach (var o in owners)
+                        reply.Add(Customer(o.Element("Customer"), false));
                 }
             }
             return reply;
@@ -207,8 +210,8 @@ namespace DmvService
                 reply.Add(d.Element("License"));
                 reply.Add(new XElement("VehicleOwner", new XElement("CustomerNumber", Text(d, "Customer/CustomerNumber"))));
                 reply.Add(Customer(d.Element("Customer"), true));
-                foreach (var restriction in d.Elements("Restriction"))
-                    reply.Add(new XElement("Restrictions", restriction));
+                if (d.Elements("Restriction").Any())
+                    reply.Add(new XElement("Restrictions", d.Elements("Restriction")));
             }
             return reply;
         }

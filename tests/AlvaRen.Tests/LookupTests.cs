@@ -30,6 +30,7 @@ public class VehicleLookupTests
         Assert.Equal("FORD", results.vehicle.MakeCode);
         Assert.Equal("2015-06-01", results.vehicle.IssueDate);
         Assert.Equal("2015-06-01", results.vehicle.OdometerDate);
+        Assert.Equal(0.5, results.transactionAmount);
     }
 
     [Fact]
@@ -60,7 +61,8 @@ public class VehicleLookupTests
     [Fact]
     public void OwnersLienHoldersAndStopsLandOnTheRightPerson()
     {
-        var vehicle = new VINLookup { vinNumber = "1FTRX18W1XKA12345" }.Lookup().vehicle;
+        var results = new VINLookup { vinNumber = "1FTRX18W1XKA12345" }.Lookup();
+        var vehicle = results.vehicle;
 
         Assert.Equal(new[] { "C2001", "C2002" }, vehicle.owners.Select(o => o.CustomerNumber));
         Assert.Equal(new[] { "JOHN", "MARY" }, vehicle.owners.Select(o => o.FirstName));
@@ -75,6 +77,11 @@ public class VehicleLookupTests
         Assert.Equal("LN", Assert.Single(lien.LienCustomer.stops).StopIssueType);
 
         Assert.Equal("TW", Assert.Single(vehicle.stops).StopIssueType);
+
+        // Each registration owner reads its own row and takes its own customer.
+        var registrationOwners = results.registration.registrationOwners;
+        Assert.Equal(new[] { "C2001", "C2002" }, registrationOwners.Select(o => o.CustomerNumber));
+        Assert.Equal(new[] { "JOHN", "MARY" }, registrationOwners.Select(o => Assert.Single(o.RegistrationCustomers).FirstName));
     }
 
     [Fact]
@@ -133,11 +140,13 @@ public class DriverAndPermitLookupTests
     [Fact]
     public void DriverLicenseLookupFindsTheDriver()
     {
-        var driver = new DriverLookups.DriverLicenseLookup { driverLicenseNumber = "S530-123-456-780" }.Lookup().driver;
+        var results = new DriverLookups.DriverLicenseLookup { driverLicenseNumber = "S530-123-456-780" }.Lookup();
+        var driver = results.driver;
         Assert.Equal("VALID", driver.EligibilityStatus);
         Assert.Equal("SMITH", driver.customer.LastName);
         Assert.Equal("CS", Assert.Single(driver.customer.stops).StopIssueType);
-        Assert.Equal("CORRECTIVE LENSES", Assert.Single(driver.restrictions).RestrictCodeDescription);
+        Assert.Equal(new[] { "CORRECTIVE LENSES", "DAYLIGHT DRIVING ONLY" }, driver.restrictions.Select(r => r.RestrictCodeDescription));
+        Assert.Equal(0.5, results.transactionAmount);
     }
 
     [Fact]
@@ -158,8 +167,9 @@ public class DriverAndPermitLookupTests
     [Fact]
     public void PermitLookupFindsThePermit()
     {
-        var permit = new AlvaRen.Lookups.Permit.PermitLookup { permitNumber = "P-1234567" }.Lookup().permit;
-        Assert.Equal("DP", permit.ParkingPermitType);
-        Assert.Equal("GREEN", permit.customer.LastName);
+        var results = new AlvaRen.Lookups.Permit.PermitLookup { permitNumber = "P-1234567" }.Lookup();
+        Assert.Equal("DP", results.permit.ParkingPermitType);
+        Assert.Equal("GREEN", results.permit.customer.LastName);
+        Assert.Equal(0.5, results.transactionAmount);
     }
 }

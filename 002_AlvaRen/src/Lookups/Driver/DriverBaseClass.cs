@@ -199,9 +199,9 @@ namespace AlvaRen.Lookups.Driver
                     i++;
                     newCustomer.stops = newStops;
                     // Get the count of restrictions
-                    int restrictionCount = getRowCount(ds, "Restrictions");
-                    // The count comes from the Restrictions table, but the values come from the
-                    // Restriction table by row index. A row that is absent yields empty strings.
+                    int restrictionCount = getRowCount(ds, "Restriction");
+                    // The count and the values both come from the Restriction table, whether the
+                    // restrictions share one Restrictions wrapper or each has its own.
                     RestrictionsObject[] newRestrictions = new RestrictionsObject[restrictionCount];
                     for (int Rows = 0; Rows < restrictionCount; Rows ++)
                     {
@@ -237,9 +237,9 @@ namespace AlvaRen.Lookups.Driver
                 }
 
             }
-            catch (Exception ex)
+            catch (Exception)
             {
-                throw ex;
+                throw;
             }
             
         }
@@ -262,14 +262,14 @@ namespace AlvaRen.Lookups.Driver
         }
 
         /// <summary>
-        /// Any failure to find or convert the value returns 0. A successful result is always a
-        /// whole number held in a double.
+        /// Any failure to find or convert the value returns 0. The value is read as written in
+        /// the reply, cents included.
         /// </summary>
         public double ConvertToNumber(DataSet ds, string tableName, int row, string fieldName)
         {
             try
             {
-                return Convert.ToInt32(ds.Tables[tableName].Rows[row][fieldName]);
+                return Convert.ToDouble(ds.Tables[tableName].Rows[row][fieldName], System.Globalization.CultureInfo.InvariantCulture);
             }
             catch
             {

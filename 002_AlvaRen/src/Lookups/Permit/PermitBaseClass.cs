@@ -163,9 +163,9 @@ namespace AlvaRen.Lookups.Permit
                 ret.permit = permit;
                 return ret;
             }
-            catch (Exception ex)
+            catch (Exception)
             {
-                throw ex;
+                throw;
             }
 
         }
@@ -188,14 +188,14 @@ namespace AlvaRen.Lookups.Permit
         }
 
         /// <summary>
-        /// Any failure to find or convert the value returns 0. A successful result is always a
-        /// whole number held in a double.
+        /// Any failure to find or convert the value returns 0. The value is read as written in
+        /// the reply, cents included.
         /// </summary>
         public double ConvertToNumber(DataSet ds, string tableName, int row, string fieldName)
         {
             try
             {
-                return Convert.ToInt32(ds.Tables[tableName].Rows[row][fieldName]);
+                return Convert.ToDouble(ds.Tables[tableName].Rows[row][fieldName], System.Globalization.CultureInfo.InvariantCulture);
             }
             catch
             {

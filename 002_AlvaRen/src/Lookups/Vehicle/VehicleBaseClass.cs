@@ -63,6 +63,7 @@ namespace AlvaRen.Lookups.Vehicle
         {
             set
             {
+                m_DemoMode = value;
                 if (value)
                 {
                     // These assignments write m_url directly, so a configured address does not go
@@ -522,14 +523,15 @@ namespace AlvaRen.Lookups.Vehicle
                     for (int i = 0; i < numberOfOwners; i++)
                     {
                         regOwnerArray[i] = new RegistrationOwnerObject();
-                        regOwnerArray[i].CustomerNumber = ConvertToString(ds, "RegistrationOwner", 0, "CustomerNumber");
-                        regOwnerArray[i].RegistrationNumber = ConvertToString(ds, "RegistrationOwner", 0, "RegistrationNumber");
-                        regOwnerArray[i].JointOwnershipNumber = ConvertToString(ds, "RegistrationOwner", 0, "JointOwnershipNumber");
+                        regOwnerArray[i].CustomerNumber = ConvertToString(ds, "RegistrationOwner", i, "CustomerNumber");
+                        regOwnerArray[i].RegistrationNumber = ConvertToString(ds, "RegistrationOwner", i, "RegistrationNumber");
+                        regOwnerArray[i].JointOwnershipNumber = ConvertToString(ds, "RegistrationOwner", i, "JointOwnershipNumber");
 
-                        // Takes every Customer row that the owner and lien blocks did not consume.
-                        // With 5 Customer rows and customerid at 3, this registration owner gets
-                        // rows 3 and 4, and customerid ends at 5.
-                        int numberOfCustomers = getRowCount(ds, "Customer") - customerid;
+                        // Each registration owner takes an equal share of the Customer rows that
+                        // the owner and lien blocks did not consume. With 5 Customer rows and
+                        // customerid at 3, a single registration owner gets rows 3 and 4; two get
+                        // one row each. customerid ends at 5.
+                        int numberOfCustomers = Math.Max(0, getRowCount(ds, "Customer") - customerid) / (numberOfOwners - i);
                         CustomerObject[] customerArray = new CustomerObject[numberOfCustomers];
 
                         for (int x = 0; x < numberOfCustomers; x++)
@@ -647,9 +649,9 @@ namespace AlvaRen.Lookups.Vehicle
                 }
 
             }
-            catch (System.Exception ex)
+            catch (System.Exception)
             {
-                throw ex;
+                throw;
             }
         }
 
@@ -685,10 +687,9 @@ namespace AlvaRen.Lookups.Vehicle
         {
             try
             {
-                // Any failure gives 0: a missing table, row or column, DBNull, or a value
-                // Convert.ToInt32 rejects. The result is typed double, but it is always a whole
-                // number in the Int32 range.
-                return Convert.ToInt32(ds.Tables[tableName].Rows[row][fieldName]);
+                // Any failure gives 0: a missing table, row or column, DBNull, or a value that
+                // is not a number. The value is read as written in the reply, cents included.
+                return Convert.ToDouble(ds.Tables[tableName].Rows[row][fieldName], System.Globalization.CultureInfo.InvariantCulture);
             }
             catch { return 0; }
         }
