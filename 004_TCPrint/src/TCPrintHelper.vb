@@ -202,7 +202,10 @@ Public Class TCPrintHelper
         Dim rptTest As New ReportDocument
         Try
             rptTest.Load(ReportName)
-            Return rptTest.RecordSelectionFormula
+            Dim strFormula As String = rptTest.RecordSelectionFormula
+            rptTest.Close()
+            rptTest.Dispose()
+            Return strFormula
         Catch ex As Exception
             If IsNothing(rptTest) = False Then
                 If rptTest.FileName <> "" Then
@@ -230,6 +233,8 @@ Public Class TCPrintHelper
                 ReDim Preserve strParameters(intCount)
                 strParameters(intCount) = rptTest.ParameterFields.Item(intCount).Name
             Next
+            rptTest.Close()
+            rptTest.Dispose()
             Return strParameters
         Catch ex As Exception
             If IsNothing(rptTest) = False Then
@@ -311,7 +316,7 @@ Public Class TCPrintHelper
                 conI.Attributes.Collection.Set("SSO Enabled", False)
                 conI.LogonProperties = logI.Collection
                 For intCount = 0 To rptReport.Database.Tables.Count - 1
-                    dcLogOnInfo = rptReport.Database.Tables(0).LogOnInfo
+                    dcLogOnInfo = rptReport.Database.Tables(intCount).LogOnInfo
                     dcLogOnInfo.ConnectionInfo = conI
                     rptReport.Database.Tables(intCount).ApplyLogOnInfo(dcLogOnInfo)
                 Next
@@ -406,10 +411,12 @@ Public Class TCPrintHelper
                 End If
             End If
             ' In VB, = Nothing is also true for "", so an empty printer name opens the dialog.
-            ' Cancel returns quietly without printing.
+            ' Cancel closes the report and returns quietly without printing.
             If rptReport.PrintOptions.PrinterName = Nothing Then
                 printDialog = New System.Windows.Forms.PrintDialog
                 If printDialog.ShowDialog = DialogResult.Cancel Then
+                    rptReport.Close()
+                    rptReport.Dispose()
                     Exit Sub
                 End If
                 rptReport.PrintOptions.PrinterName = printDialog.PrinterSettings.PrinterName
@@ -429,9 +436,12 @@ Public Class TCPrintHelper
                 End If
                 prevForm.CRViewer.ReportSource = rptReport
                 ' With Show the method returns while the viewer still uses rptReport, so the
-                ' document has to stay open after this point.
+                ' document has to stay open after this point. ShowDialog returns once the viewer
+                ' is closed, and the document is closed with it.
                 If WaitForClose Then
                     prevForm.ShowDialog()
+                    rptReport.Close()
+                    rptReport.Dispose()
                 Else
                     prevForm.Show()
                 End If
@@ -439,6 +449,8 @@ Public Class TCPrintHelper
                 ' The shorter overloads pass 0 for both page numbers, which Crystal treats as the
                 ' whole report. Copies are collated.
                 rptReport.PrintToPrinter(intCopies, True, StartPage, EndPage)
+                rptReport.Close()
+                rptReport.Dispose()
             End If
         Catch ex As Exception
             If IsNothing(rptReport) = False Then
@@ -611,6 +623,8 @@ Public Class TCPrintHelper
                     If IsNothing(returnValue) = False Then
                         rptReport.SetParameterValue(strFieldName, returnValue)
                     Else
+                        rptReport.Close()
+                        rptReport.Dispose()
                         Exit Sub
                     End If
                 End If
@@ -632,6 +646,8 @@ Public Class TCPrintHelper
 
                 rptReport.ExportToDisk(Me.ExportType, System.IO.Path.Combine(ExportPath, ExportFileName))
             End If
+            rptReport.Close()
+            rptReport.Dispose()
 
         Catch ex As Exception
             If IsNothing(rptReport) = False Then
