@@ -1004,7 +1004,7 @@ Public Class PeldaLinHelper
         If enumLoginInfo.UseDSN Then
             Return "DSN=" & enumLoginInfo.Server & ";uid=" & enumLoginInfo.UserName & ";pwd=" & enumLoginInfo.Password & ";"
         End If
-        ' LASTCHANGE 57 Database should default to Servername for Access
+        ' Database should default to Servername for Access
 
         If enumLoginInfo.Server = "" And enumLoginInfo.Database <> "" Then
             ' Fills in whichever of Server and Database is missing in the stored LoginInfo, so
@@ -1171,7 +1171,7 @@ Public Class PeldaLinHelper
             Dim Loop1 As Long
 
 
-            sql = ""     ' LASTCHANGE 57
+            sql = ""
 
             Select Case LoginInfo.DatabaseType
 
@@ -1457,7 +1457,6 @@ Public Class PeldaLinHelper
     Private Function ConvertSQLSyntax(ByVal sql As String) As String
         Dim intRows As Integer
 
-        ' LASTCHANGE 58
         Select Case enumLoginInfo.DatabaseType
             Case eDataBaseType.ACCESS2K7, eDataBaseType.MSACCESS
                 'Messy, but Access doesn't seem to like the 'delte from' syntax???
