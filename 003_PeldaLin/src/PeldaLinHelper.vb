@@ -1137,7 +1137,7 @@ Public Class PeldaLinHelper
     Public Function IsIdentityTable(TableName As String) As Boolean
 
         Try
-            Dim ds As New DataSet
+            Dim ds As DataSet
             Dim sql
 
             sql = "select COLUMN_NAME, TABLE_NAME"
@@ -1165,7 +1165,7 @@ Public Class PeldaLinHelper
     ''' </summary>
     Function GetUserTables() As String()
         Try
-            Dim Tables As New DataSet
+            Dim Tables As DataSet
             Dim TableNames(-1) As String
             Dim sql As String
             Dim Loop1 As Long
@@ -1314,8 +1314,6 @@ Public Class PeldaLinHelper
                 Return False
             End If
 
-            objDataSet = New DataSet()
-
             objDataSet = ExecuteDataset(GetConnectionString(), strSQL)
 
             If objDataSet.Tables(0).Rows.Count > 0 Then
@@ -1386,8 +1384,6 @@ Public Class PeldaLinHelper
                 Return False
             End If
 
-            objDataSet = New DataSet()
-
             objDataSet = ExecuteDataset(GetConnectionString(), strSQL)
 
             If objDataSet.Tables(0).Rows.Count > 0 Then
@@ -1416,9 +1412,6 @@ Public Class PeldaLinHelper
             'This is repoted to be sometimes very slow.
 
             DBInfo.Open()
-
-            Dim restrict() As String = New String(4) {}
-            restrict(3) = "Table"
 
             ' THIS CALL SEEMED TO TAKE A REAL LONG TIME ON THE Z-DRIVE !! (not sure why)
             TableSet = DBInfo.GetSchema("Tables")

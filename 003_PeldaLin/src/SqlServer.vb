@@ -97,9 +97,7 @@ Public Class SqlServer
             Dim clustered As Boolean = CBool(row("IsClustered").ToString())
             Dim local As Boolean = CBool(row("IsLocal").ToString())
 
-            Dim si As New ServerInstance(name, server, instance, clustered, local)
-
-            list(i) = si
+            list(i) = New ServerInstance(name, server, instance, clustered, local)
         Next
 
         Return list
@@ -140,9 +138,9 @@ Public Class SqlServer
 
             service.Stop()
 
-            ' ServiceState is compared by its enum name. The loop refreshes with no pause or limit
-            ' and ends only when the service reports Stopped.
-            While [String].Format("{0}", service.ServiceState) <> "Stopped"
+            ' The loop refreshes with no pause or limit and ends only when the service reports
+            ' Stopped.
+            While service.ServiceState <> ServiceState.Stopped
                 ' Refresh().
                 service.Refresh()
             End While
@@ -188,7 +186,7 @@ Public Class SqlServer
             service.Start()
 
             ' Polls until Running, with no pause or limit.
-            While [String].Format("{0}", service.ServiceState) <> "Running"
+            While service.ServiceState <> ServiceState.Running
                 ' Refresh().
                 service.Refresh()
             End While
@@ -234,7 +232,7 @@ Public Class SqlServer
             service.Stop()
             ' Start is issued only after the service reports Stopped, so the restart never
             ' overlaps the shutdown.
-            While [String].Format("{0}", service.ServiceState) <> "Stopped"
+            While service.ServiceState <> ServiceState.Stopped
                 ' Refresh().
                 service.Refresh()
             End While
@@ -242,7 +240,7 @@ Public Class SqlServer
             ''启动 SqlServer 数据库服务服务
             service.Start()
 
-            While [String].Format("{0}", service.ServiceState) <> "Running"
+            While service.ServiceState <> ServiceState.Running
                 ' Refresh().
                 service.Refresh()
             End While
