@@ -115,7 +115,7 @@ Public Class SqlServer
             ''获取本地服务器计算机
             Dim mc As New ManagedComputer(ServerName)
             ''定义 ServiceName 为服务端名
-            Dim ServiceName As [String] = ""
+            Dim ServiceName As String = ""
 
             ''GetEnumerator不见枚举服务器的所有的端实例，直到找到需要获取的实例名，获取其端名称
             For Each Item As Wmi.ServerInstance In mc.ServerInstances
@@ -165,7 +165,7 @@ Public Class SqlServer
             ''获取本地服务器计算机
             Dim mc As New ManagedComputer(ServerName)
             ''定义 ServiceName 为服务端名
-            Dim ServiceName As [String] = ""
+            Dim ServiceName As String = ""
 
             ''GetEnumerator不见枚举服务器的所有的端实例，直到找到需要获取的实例名，获取其端名称
             For Each Item As Wmi.ServerInstance In mc.ServerInstances
@@ -211,7 +211,7 @@ Public Class SqlServer
             ''获取本地服务器计算机
             Dim mc As New ManagedComputer(ServerName)
             ''定义 ServiceName 为服务端名
-            Dim ServiceName As [String] = ""
+            Dim ServiceName As String = ""
 
             ''GetEnumerator不见枚举服务器的所有的端实例，直到找到需要获取的实例名，获取其端名称
             For Each Item As Wmi.ServerInstance In mc.ServerInstances
