@@ -19,7 +19,7 @@ Public Class PeldaLinHelper
     ''' Starts at 1 (SQL2K). The methods here branch on LoginInfo.DatabaseType; this field is
     ''' only read back through DataBaseType.
     ''' </summary>
-    Private intDataBaseType As Integer = 1
+    Private intDataBaseType As Integer = eDataBaseType.SQL2K
     ''' <summary>
     ''' In seconds. Applied to every command, and TestConnection also uses it as the SqlClient
     ''' connection timeout.
