@@ -1400,40 +1400,40 @@ Public Class PeldaLinHelper
 
     Private Function GetAccessUserTables() As String()
         Try
-            Dim TableSet As DataTable = Nothing
+            Dim TableSchema As DataTable = Nothing
             ' Always OleDb, so this only applies to the Access types, which is how
             ' GetUserTables calls it.
-            Dim DBInfo As New OleDb.OleDbConnection
-            Dim TypeVariant() As String
+            Dim DBConnection As New OleDb.OleDbConnection
+            Dim TableNames() As String
 
-            DBInfo.ConnectionString = GetConnectionString()
+            DBConnection.ConnectionString = GetConnectionString()
 
             'Collect Table names from specified database and placed them in a datatable
             'This is repoted to be sometimes very slow.
 
-            DBInfo.Open()
+            DBConnection.Open()
 
             ' THIS CALL SEEMED TO TAKE A REAL LONG TIME ON THE Z-DRIVE !! (not sure why)
-            TableSet = DBInfo.GetSchema("Tables")
+            TableSchema = DBConnection.GetSchema("Tables")
 
             ' The schema DataTable is disconnected, so the connection can close before its
             ' rows are read.
-            DBInfo.Close()
+            DBConnection.Close()
 
-            ReDim TypeVariant(-1)
+            ReDim TableNames(-1)
 
-            For Loop1 As Int32 = 0 To TableSet.Rows.Count - 1
+            For Loop1 As Int32 = 0 To TableSchema.Rows.Count - 1
 
                 ' Column 3 is TABLE_TYPE and column 2 is TABLE_NAME. Only rows whose type is
                 ' exactly "TABLE" are kept, which drops system tables and views.
-                If TableSet.Rows(Loop1)(3).ToString() = "TABLE" Then
-                    ReDim Preserve TypeVariant(TypeVariant.Length)
-                    TypeVariant(TypeVariant.Length - 1) = TableSet.Rows(Loop1)(2).ToString()
+                If TableSchema.Rows(Loop1)(3).ToString() = "TABLE" Then
+                    ReDim Preserve TableNames(TableNames.Length)
+                    TableNames(TableNames.Length - 1) = TableSchema.Rows(Loop1)(2).ToString()
                 End If
 
             Next
 
-            Return TypeVariant
+            Return TableNames
 
 
         Catch excp As Exception
