@@ -160,10 +160,8 @@ Public Class TCPrintHelper
     ''' </summary>
     Function IsVisible(ByVal ReportName As String) As Boolean
         Dim rptTest As New ReportDocument
-        Dim bNoText As Boolean
 
         Try
-            bNoText = False
             rptTest.Load(ReportName)
             If bIgnoreDoNotPrint = False Then
                 ' The whole Keywords field must equal the marker; a marker among other keywords
@@ -267,9 +265,8 @@ Public Class TCPrintHelper
     ''' </summary>
     Public Sub PrintReport(ByVal WaitForClose As Boolean, ByVal Params() As String, ByVal ParamValues() As String, ByVal StartPage As Integer, ByVal EndPage As Integer)
         Dim rptReport As New ReportDocument
-        Dim bIsLoaded, bNoDetails As Boolean
+        Dim bNoDetails As Boolean
         Dim dcLogOnInfo As TableLogOnInfo
-        Dim ex1 As PrintException
         Dim intCount, intSorts, intSortCount As Integer
         Dim conI As ConnectionInfo
         Dim logI As DbConnectionAttributes
@@ -283,15 +280,13 @@ Public Class TCPrintHelper
                 ' PrintReport throws PrintException for a DoNotPrint report, while ExportReport
                 ' throws a plain Exception with the same text.
                 If rptReport.SummaryInfo.KeywordsInReport = "DoNotPrint" Then
-                    ex1 = New PrintException("This report is not designed to be run from this screen" & vbNewLine & _
+                    Throw New PrintException("This report is not designed to be run from this screen" & vbNewLine & _
                     "Please run this report from the menu item on the main screen")
-                    Throw ex1
                 End If
             End If
             If rptReport.SummaryInfo.KeywordsInReport = "NoDetails" Then
                 bNoDetails = True
             End If
-            bIsLoaded = rptReport.IsLoaded
 
             ' With UseDSN on, ServerName is read as the ODBC data source name and DatabaseName as
             ' the database under it. User and password are left blank so the logon comes from the
@@ -479,7 +474,7 @@ Public Class TCPrintHelper
     End Sub
     Public Sub ExportReport(ByVal WaitForClose As Boolean, ByVal Params() As String, ByVal ParamValues() As String, ByVal StartPage As Integer, ByVal EndPage As Integer)
         Dim rptReport As New ReportDocument
-        Dim bIsLoaded, bNoDetails As Boolean
+        Dim bNoDetails As Boolean
         Dim dcLogOnInfo As TableLogOnInfo
         Dim intCount, intSorts, intSortCount As Integer
         Dim bCanSort As Boolean
@@ -496,7 +491,6 @@ Public Class TCPrintHelper
             If rptReport.SummaryInfo.KeywordsInReport = "NoDetails" Then
                 bNoDetails = True
             End If
-            bIsLoaded = rptReport.IsLoaded
 
             ' Export always uses the direct server logon; UseDSN is not read here.
             For intCount = 0 To rptReport.Database.Tables.Count - 1
@@ -665,8 +659,7 @@ Public Class TCPrintHelper
     End Function
     Function EnumerateReports(ByVal PathToReports As String, ByVal FileExtension As String) As String()
         Try
-            Dim strAllReports() As String = Directory.GetFiles(PathToReports, FileExtension)
-            Return strAllReports
+            Return Directory.GetFiles(PathToReports, FileExtension)
         Catch ex As Exception
             Throw ex
         End Try

@@ -138,7 +138,6 @@ namespace CrystalDecisions.CrystalReports.Engine
         private string body = "";
 
         public string FileName { get; private set; } = "";
-        public bool IsLoaded { get; private set; }
         public string RecordSelectionFormula { get; set; } = "";
         public SummaryInfo SummaryInfo { get; } = new SummaryInfo();
         public Database Database { get; } = new Database();
@@ -182,7 +181,6 @@ namespace CrystalDecisions.CrystalReports.Engine
             }
             body = string.Join(Environment.NewLine, lines.Skip(i + 1));
             FileName = fileName;
-            IsLoaded = true;
         }
 
         public void SetParameterValue(string name, object value)
@@ -230,7 +228,6 @@ namespace CrystalDecisions.CrystalReports.Engine
 
         public void Close()
         {
-            IsLoaded = false;
         }
 
         public void Dispose() { Close(); }
