@@ -676,8 +676,8 @@ Public Class TCPrintHelper
             'searches every table so that parent table fields can be used too
             For intNum = 0 To cr1.Database.Tables.Count - 1
                 For intCount = 0 To cr1.Database.Tables(intNum).Fields.Count - 1
-                    If CType(cr1.Database.Tables(intNum).Fields.Item(intCount), FieldDefinition).Name = strFieldName Then
-                        Return CType(cr1.Database.Tables(intNum).Fields.Item(intCount), FieldDefinition)
+                    If cr1.Database.Tables(intNum).Fields.Item(intCount).Name = strFieldName Then
+                        Return cr1.Database.Tables(intNum).Fields.Item(intCount)
                     End If
                 Next
             Next
