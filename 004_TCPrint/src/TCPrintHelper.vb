@@ -271,7 +271,7 @@ Public Class TCPrintHelper
         Dim conI As ConnectionInfo
         Dim logI As DbConnectionAttributes
         Dim bCanSort As Boolean
-        Dim rfSortLCField As FieldDefinition
+        Dim rfSortField As FieldDefinition
         Dim printDialog As System.Windows.Forms.PrintDialog
         Try
             bNoDetails = False
@@ -374,9 +374,9 @@ Public Class TCPrintHelper
                 ' A name matching no table field is skipped. Only the report's first sort field is
                 ' rewritten, so with several matching entries the last one wins.
                 For intCount = 0 To SortFields.GetUpperBound(0)
-                    rfSortLCField = GetReportFieldFromStringName(rptReport, SortFields(intCount)(0))
-                    If IsNothing(rfSortLCField) = False Then
-                        rptReport.DataDefinition.SortFields(0).Field = rfSortLCField
+                    rfSortField = GetReportFieldFromStringName(rptReport, SortFields(intCount)(0))
+                    If IsNothing(rfSortField) = False Then
+                        rptReport.DataDefinition.SortFields(0).Field = rfSortField
                         rptReport.DataDefinition.SortFields(0).SortDirection = CInt(SortFields(intCount)(1))
                     End If
                 Next
@@ -478,7 +478,7 @@ Public Class TCPrintHelper
         Dim dcLogOnInfo As TableLogOnInfo
         Dim intCount, intSorts, intSortCount As Integer
         Dim bCanSort As Boolean
-        Dim rfSortLCField As FieldDefinition
+        Dim rfSortField As FieldDefinition
         Try
             bNoDetails = False
             rptReport.Load(strReportPath)
@@ -537,9 +537,9 @@ Public Class TCPrintHelper
             End Try
             If bCanSort = True Then
                 For intCount = 0 To SortFields.GetUpperBound(0)
-                    rfSortLCField = GetReportFieldFromStringName(rptReport, SortFields(intCount)(0))
-                    If IsNothing(rfSortLCField) = False Then
-                        rptReport.DataDefinition.SortFields(0).Field = rfSortLCField
+                    rfSortField = GetReportFieldFromStringName(rptReport, SortFields(intCount)(0))
+                    If IsNothing(rfSortField) = False Then
+                        rptReport.DataDefinition.SortFields(0).Field = rfSortField
                         rptReport.DataDefinition.SortFields(0).SortDirection = CInt(SortFields(intCount)(1))
                     End If
                 Next
@@ -669,15 +669,15 @@ Public Class TCPrintHelper
     ''' Tables are scanned in order and the first field whose name matches exactly is returned. Any
     ''' error during the scan yields Nothing, which callers treat as "do not sort".
     ''' </summary>
-    Private Function GetReportFieldFromStringName(ByVal cr1 As ReportDocument, ByVal strFieldName As String) As FieldDefinition
+    Private Function GetReportFieldFromStringName(ByVal rptReport As ReportDocument, ByVal strFieldName As String) As FieldDefinition
         Dim intCount, intNum As Integer
         Try
             intCount = 0 : intNum = 0
             'searches every table so that parent table fields can be used too
-            For intNum = 0 To cr1.Database.Tables.Count - 1
-                For intCount = 0 To cr1.Database.Tables(intNum).Fields.Count - 1
-                    If cr1.Database.Tables(intNum).Fields.Item(intCount).Name = strFieldName Then
-                        Return cr1.Database.Tables(intNum).Fields.Item(intCount)
+            For intNum = 0 To rptReport.Database.Tables.Count - 1
+                For intCount = 0 To rptReport.Database.Tables(intNum).Fields.Count - 1
+                    If rptReport.Database.Tables(intNum).Fields.Item(intCount).Name = strFieldName Then
+                        Return rptReport.Database.Tables(intNum).Fields.Item(intCount)
                     End If
                 Next
             Next
