@@ -1,7 +1,6 @@
 using System;
 using System.IO;
 using System.Text;
-using System.Runtime.Serialization;
 using System.Data;
 using System.Net;
 using System.Web;
@@ -26,8 +25,6 @@ namespace AlvaRen
                 // StreamReader decodes as UTF-8 by default and switches if it finds a byte-order
                 // mark.
                 Stream stream = new MemoryStream(response);
-
-                DataContractSerializer ser = new DataContractSerializer(typeof(string));
 
                 string s = "";
                 StreamReader reader = new StreamReader(stream);

@@ -33,9 +33,7 @@ namespace AlvaRen.Lookups.Driver
             {
                 DMVLookup lookup = new DMVLookup();
                 DataSet ds = lookup.Lookup(userName, password, url + "searchKey=DLN&dlNumber=" + driverLicenseNumber);
-                Results results = new Results();
-                results = CreateDataObject(ds);
-                return results;
+                return CreateDataObject(ds);
             }
             catch (Exception ex)
             {

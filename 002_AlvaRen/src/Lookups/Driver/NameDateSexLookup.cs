@@ -48,9 +48,7 @@ namespace AlvaRen.Lookups.Driver
                 // Values go into the query exactly as given, with no format check. Empty ones are
                 // still sent, so an empty middleName becomes "middleName=".
                 DataSet ds = lookup.Lookup(userName, password, url + "searchKey=NDS&firstName=" + firstName + "&lastName=" + lastName + "&middleName=" + middleName + "&dateOfBirth=" + dateOfBirth + "&sexCd=" + Sex);
-                Results results = new Results();
-                results = CreateDataObject(ds);
-                return results;
+                return CreateDataObject(ds);
             }
             catch (Exception ex)
             {

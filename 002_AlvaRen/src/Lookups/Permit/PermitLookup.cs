@@ -32,9 +32,7 @@ namespace AlvaRen.Lookups.Permit
             {
                 DMVLookup lookup = new DMVLookup();
                 DataSet ds = lookup.Lookup(userName, password, url + "searchKey=PPN&parkingPermitNumber=" + permitNumber);
-                Results results = new Results();
-                results = CreateDataObject(ds);
-                return results;
+                return CreateDataObject(ds);
             }
             catch (Exception ex)
             {

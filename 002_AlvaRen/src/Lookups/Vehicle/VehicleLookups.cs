@@ -32,11 +32,7 @@ namespace AlvaRen.Lookups.Vehicle
                 // base class must already end where a parameter can follow, for example with "?"
                 // or "&".
                 DataSet resultsDS = DMVLU.Lookup(userName, password, url + "searchKey=LPN&plate=" + licensePlateNumber);
-                Results resultsDO = new Results();
-                // The Results created on the line above is replaced at once. What is returned is
-                // whatever CreateDataObject builds from the DataSet.
-                resultsDO = CreateDataObject(resultsDS);
-                return resultsDO;
+                return CreateDataObject(resultsDS);
             }
             catch (Exception ex)
             {
@@ -70,9 +66,7 @@ namespace AlvaRen.Lookups.Vehicle
                 // unset year goes out as an empty "decalYear=" parameter rather than being left
                 // out.
                 DataSet resultsDS = DMVLU.Lookup(userName, password, url + "searchKey=DEN&decalNumber=" + decalNumber + "&decalYear=" + decalYear);
-                Results resultsDO = new Results();
-                resultsDO = CreateDataObject(resultsDS);
-                return resultsDO;
+                return CreateDataObject(resultsDS);
             }
             catch (Exception ex)
             {
@@ -101,9 +95,7 @@ namespace AlvaRen.Lookups.Vehicle
                 // Unlike the plate and licence numbers, the VIN is sent as given. Spaces or
                 // hyphens in it reach the service unchanged.
                 DataSet resultsDS = DMVLU.Lookup(userName, password, url + "searchKey=VIN&vin=" + vinNumber);
-                Results resultsDO = new Results();
-                resultsDO = CreateDataObject(resultsDS);
-                return resultsDO;
+                return CreateDataObject(resultsDS);
             }
             catch (Exception ex)
             {
@@ -133,9 +125,7 @@ namespace AlvaRen.Lookups.Vehicle
                 // An empty titleType is still sent as "titleType=". The service sees it as a blank
                 // value, not as a missing parameter.
                 DataSet resultsDS = DMVLU.Lookup(userName, password, url + "searchKey=TIN&title=" + titleNumber + "&titleType=" + titleType);
-                Results resultsDO = new Results();
-                resultsDO = CreateDataObject(resultsDS);
-                return resultsDO;
+                return CreateDataObject(resultsDS);
             }
             catch (Exception ex)
             {
@@ -165,9 +155,7 @@ namespace AlvaRen.Lookups.Vehicle
                 // use different search keys and parameters (VRN/vesselRegNo here, DVN/docVesselNo
                 // below).
                 DataSet resultsDS = DMVLU.Lookup(userName, password, url + "searchKey=VRN&vesselRegNo=" + registrationNumber);
-                Results resultsDO = new Results();
-                resultsDO = CreateDataObject(resultsDS);
-                return resultsDO;
+                return CreateDataObject(resultsDS);
             }
             catch (Exception ex)
             {
@@ -193,9 +181,7 @@ namespace AlvaRen.Lookups.Vehicle
             {
                 DMVLookup DMVLU = new DMVLookup();
                 DataSet resultsDS = DMVLU.Lookup(userName, password, url + "searchKey=DVN&docVesselNo=" + registrationNumber);
-                Results resultsDO = new Results();
-                resultsDO = CreateDataObject(resultsDS);
-                return resultsDO;
+                return CreateDataObject(resultsDS);
             }
             catch (Exception ex)
             {
@@ -231,9 +217,7 @@ namespace AlvaRen.Lookups.Vehicle
                 // The number is sent without hyphens because of the driverLicenseNumber setter.
                 // Code that sets the private field directly would skip that cleanup.
                 DataSet resultsDS = DMVLU.Lookup(userName, password, url + "searchKey=DLO&dlNumber=" + driverLicenseNumber);
-                Results resultsDO = new Results();
-                resultsDO = CreateDataObject(resultsDS);
-                return resultsDO;
+                return CreateDataObject(resultsDS);
             }
             catch (Exception ex)
             {
