@@ -22,7 +22,7 @@ namespace AlvaRen.Lookups.Driver
             set
             {
                 // Strip out any dashes
-                m_driverLicenseNumber = value.ToString().Replace("-", "");
+                m_driverLicenseNumber = value.Replace("-", "");
             }
         }
         #endregion

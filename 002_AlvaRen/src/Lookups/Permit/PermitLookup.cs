@@ -21,7 +21,7 @@ namespace AlvaRen.Lookups.Permit
             // throws.
             set
             {
-                m_permitNumber = value.ToString().Replace("-", "");
+                m_permitNumber = value.Replace("-", "");
             }
         }
         #endregion

@@ -13,9 +13,8 @@ namespace AlvaRen.Lookups.Vehicle
         public string licensePlateNumber
         {
             // All spaces are stripped before the plate is stored, so "ABC 123" is queried as
-            // "ABC123". A null value throws NullReferenceException here, because ToString is
-            // called on it.
-            set { m_licensePlateNumber = value.ToString().Replace(" ", ""); }
+            // "ABC123". A null value throws NullReferenceException here.
+            set { m_licensePlateNumber = value.Replace(" ", ""); }
             get { return m_licensePlateNumber; }
         }
 
@@ -200,8 +199,8 @@ namespace AlvaRen.Lookups.Vehicle
         public string driverLicenseNumber
         {
             // Hyphens are stripped before storing, so "A12-345-678" is queried as "A12345678".
-            // Spaces are kept. A null value throws NullReferenceException at ToString.
-            set { m_driverLicenseNumber = value.ToString().Replace("-", ""); }
+            // Spaces are kept. A null value throws NullReferenceException.
+            set { m_driverLicenseNumber = value.Replace("-", ""); }
             get { return m_driverLicenseNumber; }
         }
 
