@@ -34,15 +34,15 @@ namespace AlvaRen
                 // to DataSet deserialization.
                 // We need to strip these guys out.
                 // First - we will count the CustomerStops groups
-                int vehicleCount = 0;
+                int customerStopsCount = 0;
                 // Second - we will count the individual Stops
-                int customerCount = 0;
+                int stopCount = 0;
                 // Tag our new additions
                 string tag = "";
                 // Target XML
-                string originalXML = "";
+                string targetXML = "";
                 // Loop through the XML - if we find a VehicleStops (count=0) we skip it
-                // If we find a CustomerStops (count=0) we increment the vehicleCount and skip it
+                // If we find a CustomerStops (count=0) we increment the customerStopsCount and skip it
                 // If we find  CustomerStops (>0) we replace it with the numbered version
                 // If we find Stop (>0) we replace it with the numbered version
 
@@ -64,45 +64,45 @@ namespace AlvaRen
                         // non-empty group becomes CustomerStops1.
                         case "CustomerStops />":
                             // These guys have 0 records - just count them
-                            vehicleCount = vehicleCount + 1;
+                            customerStopsCount = customerStopsCount + 1;
                             break;
                         case "CustomerStops>":
                             // Tag and add
-                            tag = "<" + "CustomerStops" + vehicleCount + ">";
-                            originalXML = originalXML + tag;
+                            tag = "<" + "CustomerStops" + customerStopsCount + ">";
+                            targetXML = targetXML + tag;
                             break;
                         case "/CustomerStops>":
                             // End Tag and add
-                            originalXML = originalXML + "<" + node.Substring(0, node.Length - 1) + vehicleCount + ">";
+                            targetXML = targetXML + "<" + node.Substring(0, node.Length - 1) + customerStopsCount + ">";
                             // The counter advances at the closing tag, so the opening and closing
                             // tags share one number.
-                            vehicleCount = vehicleCount + 1;
+                            customerStopsCount = customerStopsCount + 1;
                             break;
                         case "Stop>":
                             // Tag and add
-                            tag = "<" + "Stop" + customerCount + ">";
-                            originalXML = originalXML + tag;
+                            tag = "<" + "Stop" + stopCount + ">";
+                            targetXML = targetXML + tag;
                             break;
                         case "/Stop>":
                             // End Tag and add
-                            originalXML = originalXML + "<" + node.Substring(0, node.Length - 1) + customerCount + ">";
+                            targetXML = targetXML + "<" + node.Substring(0, node.Length - 1) + stopCount + ">";
                             // Stop numbers run across all groups and never restart.
-                            customerCount = customerCount + 1;
+                            stopCount = stopCount + 1;
                             break;
                         default:
                             // Text after a tag stays in the same fragment, so it is kept along
                             // with the tag.
-                            originalXML = originalXML + "<" + node;
+                            targetXML = targetXML + "<" + node;
                             break;
                     }
                 }
 
                 // We will always have an extra "<" at the beginning - lets remove it
-                originalXML = originalXML.Substring(1);
+                targetXML = targetXML.Substring(1);
 
                 // Create a new DataSet from the XML String we just built
                 // Build the dataset from our new XML
-                byte[] byteArray = Encoding.UTF8.GetBytes(originalXML);
+                byte[] byteArray = Encoding.UTF8.GetBytes(targetXML);
                 MemoryStream memoryStream = new MemoryStream(byteArray);
                 DataSet ds = new DataSet();
                 // With no schema, ReadXml infers tables from the element names and stores the
