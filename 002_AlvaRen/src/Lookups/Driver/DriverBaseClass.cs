@@ -90,11 +90,11 @@ namespace AlvaRen.Lookups.Driver
                 int recordCount = Convert.ToInt32(ConvertToNumber(ds,"DriverRecordResponse",0, "RecordCount"));
                 // Build a couple of indexes To keep track of our stuff
                 int i = 0;
-                // stopsIndex selects a CustomerStops table by its number suffix. stopsIndex2
+                // stopsIndex selects a CustomerStops table by its number suffix. stopCounter
                 // selects Stop tables, which DMVLookup numbers across the whole reply rather than
                 // per group.
                 int stopsIndex = 0;
-                int stopsIndex2 = 0;
+                int stopCounter = 0;
                 // Now build our results
                 Results ret = new Results();
                 DriverObject newDriver = new DriverObject();
@@ -185,15 +185,15 @@ namespace AlvaRen.Lookups.Driver
                         // Each stop is row 0 of its own table, because DMVLookup renames every
                         // Stop element with a running number. Two stops are read from Stop0 and
                         // Stop1.
-                        newStops[stopRows].StopIssueType = ConvertToString(ds, "Stop" + stopsIndex2.ToString(), 0, "StopIssueType");
-                        newStops[stopRows].StopIssueTypeDescription = ConvertToString(ds, "Stop" + stopsIndex2.ToString(), 0, "StopIssueTypeDescription");
-                        newStops[stopRows].StopIssueDate = ConvertToString(ds, "Stop" + stopsIndex2.ToString(), 0, "StopIssueDate");
-                        newStops[stopRows].StopClearDate = ConvertToString(ds, "Stop" + stopsIndex2.ToString(), 0, "StopClearDate");
-                        newStops[stopRows].VehicleNumber = ConvertToString(ds, "Stop" + stopsIndex2.ToString(), 0, "VehicleNumber");
-                        newStops[stopRows].IdentificationNumber = ConvertToString(ds, "Stop" + stopsIndex2.ToString(), 0, "IdentificationNumber");
-                        newStops[stopRows].CustomerNumber = ConvertToString(ds, "Stop" + stopsIndex2.ToString(), 0, "CustomerNumber");
-                        newStops[stopRows].LicensePlateNumber = ConvertToString(ds, "Stop" + stopsIndex2.ToString(), 0, "LicensePlateNumber");
-                        stopsIndex2++;
+                        newStops[stopRows].StopIssueType = ConvertToString(ds, "Stop" + stopCounter.ToString(), 0, "StopIssueType");
+                        newStops[stopRows].StopIssueTypeDescription = ConvertToString(ds, "Stop" + stopCounter.ToString(), 0, "StopIssueTypeDescription");
+                        newStops[stopRows].StopIssueDate = ConvertToString(ds, "Stop" + stopCounter.ToString(), 0, "StopIssueDate");
+                        newStops[stopRows].StopClearDate = ConvertToString(ds, "Stop" + stopCounter.ToString(), 0, "StopClearDate");
+                        newStops[stopRows].VehicleNumber = ConvertToString(ds, "Stop" + stopCounter.ToString(), 0, "VehicleNumber");
+                        newStops[stopRows].IdentificationNumber = ConvertToString(ds, "Stop" + stopCounter.ToString(), 0, "IdentificationNumber");
+                        newStops[stopRows].CustomerNumber = ConvertToString(ds, "Stop" + stopCounter.ToString(), 0, "CustomerNumber");
+                        newStops[stopRows].LicensePlateNumber = ConvertToString(ds, "Stop" + stopCounter.ToString(), 0, "LicensePlateNumber");
+                        stopCounter++;
                     }
                     stopsIndex ++;
                     i++;
@@ -209,7 +209,7 @@ namespace AlvaRen.Lookups.Driver
                         newRestrictions[Rows].RestrictCode = ConvertToString(ds, "Restriction", Rows, "RestrictCode");
                         newRestrictions[Rows].RestrictCodeDescription = ConvertToString(ds, "Restriction", Rows, "RestrictCodeDescription");
                         newRestrictions[Rows].RestrictExpireDate = ConvertToString(ds, "Restriction", Rows, "RestrictExpireDate");
-                        stopsIndex2++;
+                        stopCounter++;
                     }
                     // Update the return object
                     newDriver.restrictions = newRestrictions;
