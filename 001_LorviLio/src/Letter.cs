@@ -250,8 +250,7 @@ namespace LorviLio
 						}
 					}
 				}
-				DataSet dataSet = null;
-				dataSet = this.data.ExecuteDataset(this.data.GetConnectionString(), text);
+				DataSet dataSet = this.data.ExecuteDataset(this.data.GetConnectionString(), text);
 				// Each row is reloaded through getLetter by its id, one extra query per row; an
 				// entry is null if that row is gone by the time it is reloaded.
 				if (dataSet.Tables[0].Rows.Count > 0)
@@ -259,7 +258,6 @@ namespace LorviLio
 					Array.Resize<Letter>(ref array, dataSet.Tables[0].Rows.Count);
 					for (int i = 0; i < dataSet.Tables[0].Rows.Count; i++)
 					{
-						array[i] = new Letter(this.data);
 						array[i] = this.getLetter(dataSet.Tables[0].Rows[i]["id"].ToString());
 					}
 				}
@@ -283,8 +281,7 @@ namespace LorviLio
 				this.strUID = Guid.NewGuid().ToString();
                 // Active is not in the column list, so the new row's Active comes from the table.
                 string query = "INSERT INTO Letters (id,VehicleID,DateToMail,Mailed,DateMailed,MailSendType,ConfirmationNo,LocationID)VALUES ('" + Main.rq(this.strUID) + "','" + Main.rq(this.vehicleID) + "','" + Main.GetValidDateFromDate(this.dateToMail) + "'," + (int)this.mailed + ",'" + Main.GetValidDateFromDate(this.dateMailed) + "'," + (int)this.mailSendType + ",'" + Main.rq(this.confirmationNo) + "','" + Main.rq(this.LocationID) + "')";
-				bool flag = this.data.ExecuteNonQuery(this.data.GetConnectionString(), query);
-				if (!flag)
+				if (!this.data.ExecuteNonQuery(this.data.GetConnectionString(), query))
 				{
 					throw this.data.LastDataError.GetException();
 				}
@@ -301,8 +298,7 @@ namespace LorviLio
 				// Matches on id, so only an instance from AddNew or getLetter changes an existing
 				// row. Active is written here, so this also reactivates or deactivates.
 				string query = "UPDATE Letters SET VehicleID = '" + Main.rq(this.vehicleID) + "',DateToMail = '" + Main.GetValidDateFromDate(this.dateToMail) + "',Mailed = '" + (int)this.mailed + "',DateMailed = '" + Main.GetValidDateFromDate(this.dateMailed) + "',MailSendType = '" + (int)this.mailSendType + "',ConfirmationNo = '" + Main.rq(this.confirmationNo) + "',LocationID = '" + Main.rq(this.LocationID) + "',Active = '" + Main.CBoolToInt(this.Active) + "' WHERE id = '" + Main.rq(this.strUID) + "'";
-				bool flag = this.data.ExecuteNonQuery(this.data.GetConnectionString(), query);
-				if (!flag)
+				if (!this.data.ExecuteNonQuery(this.data.GetConnectionString(), query))
 				{
 					throw this.data.LastDataError.GetException();
 				}
@@ -333,8 +329,7 @@ namespace LorviLio
 				{
 					text = "UPDATE Letters SET Active = 0 WHERE id = '" + Main.rq(this.strUID) + "'";
 				}
-				bool flag = this.data.ExecuteNonQuery(this.data.GetConnectionString(), text);
-				if (!flag)
+				if (!this.data.ExecuteNonQuery(this.data.GetConnectionString(), text))
 				{
 					throw this.data.LastDataError.GetException();
 				}
@@ -351,7 +346,7 @@ namespace LorviLio
 		{
 			try
 			{
-				DataSet dataSet = new DataSet();
+				DataSet dataSet;
 				string query = "SELECT * FROM Letters WHERE id = '" + Main.rq(id) + "'";
 				dataSet = this.data.ExecuteDataset(this.data.GetConnectionString(), query);
 				if (dataSet.Tables[0].Rows.Count > 0)
@@ -383,7 +378,7 @@ namespace LorviLio
 			try
 			{
 				Letter[] array = new Letter[0];
-				DataSet dataSet = new DataSet();
+				DataSet dataSet;
 				// Unlike Find, this has no row limit and no ordering.
 				string query = "SELECT * FROM Letters WHERE Active = 1";
 				dataSet = this.data.ExecuteDataset(this.data.GetConnectionString(), query);
@@ -392,7 +387,6 @@ namespace LorviLio
 					Array.Resize<Letter>(ref array, dataSet.Tables[0].Rows.Count);
 					for (int i = 0; i < dataSet.Tables[0].Rows.Count; i++)
 					{
-						array[i] = new Letter(this.data);
 						array[i] = this.getLetter(dataSet.Tables[0].Rows[i]["id"].ToString());
 					}
 				}

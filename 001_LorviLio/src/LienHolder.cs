@@ -250,8 +250,7 @@ namespace LorviLio
 						}
 					}
 				}
-				DataSet dataSet = null;
-				dataSet = this.data.ExecuteDataset(this.data.GetConnectionString(), text);
+				DataSet dataSet = this.data.ExecuteDataset(this.data.GetConnectionString(), text);
 				// Each row is reloaded through getLienHolder by its id, one extra query per row;
 				// an entry is null if that row is gone by the time it is reloaded.
 				if (dataSet.Tables[0].Rows.Count > 0)
@@ -259,7 +258,6 @@ namespace LorviLio
 					Array.Resize<LienHolder>(ref array, dataSet.Tables[0].Rows.Count);
 					for (int i = 0; i < dataSet.Tables[0].Rows.Count; i++)
 					{
-						array[i] = new LienHolder(this.data);
 						array[i] = this.getLienHolder(dataSet.Tables[0].Rows[i]["id"].ToString());
 					}
 				}
@@ -284,8 +282,7 @@ namespace LorviLio
 				// Number goes in unquoted as a number. Active is not in the column list, so the
 				// new row's Active comes from the table.
 				string query = "INSERT INTO LienHolders (id,VehicleID,Number,FirstName,LastName,Address1,Address2,City,State,Zip,LocationID)VALUES ('" + Main.rq(this.strUID) + "','" + Main.rq(this.VehicleID) + "'," + this.Number + ",'" + Main.rq(this.FirstName) + "','" + Main.rq(this.LastName) + "','" + Main.rq(this.Address1) + "','" + Main.rq(this.Address2) + "','" + Main.rq(this.City) + "','" + Main.rq(this.State) + "','" + Main.rq(this.Zip) + "','" + Main.rq(this.LocationID) + "')";
-				bool flag = this.data.ExecuteNonQuery(this.data.GetConnectionString(), query);
-				if (!flag)
+				if (!this.data.ExecuteNonQuery(this.data.GetConnectionString(), query))
 				{
 					throw this.data.LastDataError.GetException();
 				}
@@ -302,8 +299,7 @@ namespace LorviLio
 				// Matches on id, so only an instance from AddNew or getLienHolder changes an
 				// existing row. Active is written here, so this also reactivates or deactivates.
 				string query = "UPDATE LienHolders SET VehicleID = '" + Main.rq(this.VehicleID) + "',Number = " + this.Number + ",FirstName = '" + Main.rq(this.FirstName) + "',LastName = '" + Main.rq(this.LastName) + "',Address1 = '" + Main.rq(this.Address1) + "',Address2 = '" + Main.rq(this.Address2) + "',City = '" + Main.rq(this.City) + "',State = '" + Main.rq(this.State) + "',Zip = '" + Main.rq(this.Zip) + "',LocationID = '" + Main.rq(this.LocationID) + "',Active = " + Main.CBoolToInt(this.Active) + " WHERE id = '" + Main.rq(this.strUID) + "'";
-				bool flag = this.data.ExecuteNonQuery(this.data.GetConnectionString(), query);
-				if (!flag)
+				if (!this.data.ExecuteNonQuery(this.data.GetConnectionString(), query))
 				{
 					throw this.data.LastDataError.GetException();
 				}
@@ -335,8 +331,7 @@ namespace LorviLio
 				{
 					text = "UPDATE LienHolders SET Active = 0 WHERE id = '" + Main.rq(this.strUID) + "'";
 				}
-				bool flag = this.data.ExecuteNonQuery(this.data.GetConnectionString(), text);
-				if (!flag)
+				if (!this.data.ExecuteNonQuery(this.data.GetConnectionString(), text))
 				{
 					throw this.data.LastDataError.GetException();
 				}
@@ -353,7 +348,7 @@ namespace LorviLio
 		{
 			try
 			{
-				DataSet dataSet = new DataSet();
+				DataSet dataSet;
 				string query = "SELECT * FROM LienHolders WHERE id = '" + Main.rq(id) + "'";
 				dataSet = this.data.ExecuteDataset(this.data.GetConnectionString(), query);
 				if (dataSet.Tables[0].Rows.Count > 0)
@@ -385,7 +380,7 @@ namespace LorviLio
 			try
 			{
 				LienHolder[] array = new LienHolder[0];
-				DataSet dataSet = new DataSet();
+				DataSet dataSet;
 				// Unlike Find, this has no row limit. Rows that share a Number come back in no set
 				// order.
 				string query = "SELECT * FROM LienHolders WHERE Active = 1 ORDER BY Number";
@@ -395,7 +390,6 @@ namespace LorviLio
 					Array.Resize<LienHolder>(ref array, dataSet.Tables[0].Rows.Count);
 					for (int i = 0; i < dataSet.Tables[0].Rows.Count; i++)
 					{
-						array[i] = new LienHolder(this.data);
 						array[i] = this.getLienHolder(dataSet.Tables[0].Rows[i]["id"].ToString());
 					}
 				}

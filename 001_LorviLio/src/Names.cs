@@ -114,8 +114,7 @@ namespace LorviLio
                    }
                    
                 }
-                System.Data.DataSet rst = null;
-                rst = data.ExecuteDataset(data.GetConnectionString(), strSQL);
+                System.Data.DataSet rst = data.ExecuteDataset(data.GetConnectionString(), strSQL);
 
                 if(rst.Tables[0].Rows.Count > 0) {
                     System.Array.Resize(ref results, rst.Tables[0].Rows.Count);
@@ -215,7 +214,7 @@ namespace LorviLio
         public Owner getOwner(String id)
         {
             try {
-                System.Data.DataSet rst = new System.Data.DataSet();
+                System.Data.DataSet rst;
                 string SQL = "SELECT * FROM Owners WHERE id = '" + Main.rq(id) + "'";
 
                 rst = data.ExecuteDataset(data.GetConnectionString(), SQL);
@@ -253,7 +252,7 @@ namespace LorviLio
             {
                 Owner[] results = new Owner[0];
 
-                System.Data.DataSet rst = new System.Data.DataSet();
+                System.Data.DataSet rst;
                 string SQL = "SELECT * FROM Owners WHERE Active = 1 ORDER BY Number";
 
                 rst = data.ExecuteDataset(data.GetConnectionString(), SQL);
@@ -309,7 +308,7 @@ namespace LorviLio
         {
             data = dataObject;
 
-            System.Data.DataSet rst = new System.Data.DataSet();
+            System.Data.DataSet rst;
             string SQL = "SELECT * FROM Locations";
 
             rst = data.ExecuteDataset(data.GetConnectionString(), SQL);
@@ -404,7 +403,7 @@ namespace LorviLio
         public StoreLocation getLocation(String id)
         {
             try {
-                System.Data.DataSet rst = new System.Data.DataSet();
+                System.Data.DataSet rst;
                 string SQL = "SELECT * FROM Locations WHERE id = '" + Main.rq(id) + "'";
 
                 rst = data.ExecuteDataset(data.GetConnectionString(), SQL);
@@ -436,7 +435,7 @@ namespace LorviLio
             {
                 StoreLocation[] results = new StoreLocation[0];
 
-                System.Data.DataSet rst = new System.Data.DataSet();
+                System.Data.DataSet rst;
                 string SQL = "SELECT * FROM Locations WHERE Active = 1";
 
                 rst = data.ExecuteDataset(data.GetConnectionString(), SQL);

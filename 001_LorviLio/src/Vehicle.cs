@@ -308,15 +308,13 @@ namespace LorviLio
 					}
 				}
 
-				DataSet	Dataset = null;
-				Dataset = data.ExecuteDataset(data.GetConnectionString(), strSQLStatement);
+				DataSet	Dataset = data.ExecuteDataset(data.GetConnectionString(), strSQLStatement);
 
 				if (Dataset.Tables[0].Rows.Count > 0)
 				{
 					Array.Resize<Vehicle>(ref objVehicles, Dataset.Tables[0].Rows.Count);
 					for (int iLoop = 0;iLoop<Dataset.Tables[0].Rows.Count;iLoop++)
 					{
-						objVehicles[iLoop] = new Vehicle(this.data);
 						objVehicles[iLoop] = this.getVehicle(Dataset.Tables[0].Rows[iLoop]["id"].ToString());
 					}
 				}
@@ -437,7 +435,7 @@ namespace LorviLio
 			{
 				// "*************** class [Vehicle] - [getVehicle] ***************"
 					
-				DataSet	vehicleDataset = new DataSet();
+				DataSet	vehicleDataset;
 					
 				string strSQLStatement = "SELECT * FROM Vehicles WHERE id = '" + Main.rq(id) + "'";
 				vehicleDataset = data.ExecuteDataset(data.GetConnectionString(), strSQLStatement);
@@ -504,7 +502,7 @@ namespace LorviLio
 			{
 				Vehicle[] objVehicles = new Vehicle[0];
 				
-				DataSet Dataset = new DataSet();
+				DataSet Dataset;
 				string strSQLStatement = "SELECT * FROM Vehicles WHERE Active = 1";
 				Dataset = data.ExecuteDataset(data.GetConnectionString(), strSQLStatement);
 
@@ -513,7 +511,6 @@ namespace LorviLio
 					Array.Resize<Vehicle>(ref objVehicles, Dataset.Tables[0].Rows.Count);
 					for (int iLoop = 0;iLoop<Dataset.Tables[0].Rows.Count;iLoop++)
 					{
-						objVehicles[iLoop] = new Vehicle(this.data);
 						objVehicles[iLoop] = this.getVehicle(Dataset.Tables[0].Rows[iLoop]["id"].ToString());
 					}
 				}
@@ -532,7 +529,7 @@ namespace LorviLio
 			{
 				Vehicle[] objVehicles = new Vehicle[0];
 				
-				DataSet Dataset = new DataSet();
+				DataSet Dataset;
 				string strSQLStatement = "SELECT DISTINCT Vehicles.id FROM Vehicles INNER JOIN Letters ON Letters.VehicleID = Vehicles.id WHERE Vehicles.Active = 1 AND Letters.Mailed != 2";
 				Dataset = data.ExecuteDataset(data.GetConnectionString(), strSQLStatement);
 
@@ -541,7 +538,6 @@ namespace LorviLio
 					Array.Resize<Vehicle>(ref objVehicles, Dataset.Tables[0].Rows.Count);
 					for (int iLoop = 0;iLoop<Dataset.Tables[0].Rows.Count;iLoop++)
 					{
-						objVehicles[iLoop] = new Vehicle(this.data);
 						objVehicles[iLoop] = this.getVehicle(Dataset.Tables[0].Rows[iLoop]["id"].ToString());
 					}
 				}
