@@ -200,7 +200,7 @@ namespace LorviLio
 		}
 		public Letter[] Find(string OrderBy, Letter.Direction Direction, bool IncludeInactive, int TopN)
 		{
-			Letter[] array;
+			Letter[] letters;
 			try
 			{
 				// Zero asks for every row; a limit of one billion covers that.
@@ -208,30 +208,30 @@ namespace LorviLio
 				{
 					TopN = 1000000000;
 				}
-				array = new Letter[0];
-				string text = "";
-				text = text + Main.BuildSQLStatement(this.data.LoginInfo.DatabaseType, "VehicleID", this.vehicleID, Main.DataType.oString);
-				text += Main.BuildSQLStatement(this.data.LoginInfo.DatabaseType, "Mailed", (int)this.mailed, Main.DataType.oNumber);
-				text += Main.BuildSQLStatement(this.data.LoginInfo.DatabaseType, "DateToMail", this.searchDateToMail, Main.DataType.oDateTime);
-				text += Main.BuildSQLStatement(this.data.LoginInfo.DatabaseType, "DateMailed", this.searchDateMailed, Main.DataType.oDateTime);
-				text += Main.BuildSQLStatement(this.data.LoginInfo.DatabaseType, "ConfirmationNo", this.confirmationNo, Main.DataType.oString);
+				letters = new Letter[0];
+				string query = "";
+				query = query + Main.BuildSQLStatement(this.data.LoginInfo.DatabaseType, "VehicleID", this.vehicleID, Main.DataType.oString);
+				query += Main.BuildSQLStatement(this.data.LoginInfo.DatabaseType, "Mailed", (int)this.mailed, Main.DataType.oNumber);
+				query += Main.BuildSQLStatement(this.data.LoginInfo.DatabaseType, "DateToMail", this.searchDateToMail, Main.DataType.oDateTime);
+				query += Main.BuildSQLStatement(this.data.LoginInfo.DatabaseType, "DateMailed", this.searchDateMailed, Main.DataType.oDateTime);
+				query += Main.BuildSQLStatement(this.data.LoginInfo.DatabaseType, "ConfirmationNo", this.confirmationNo, Main.DataType.oString);
 				if (!IncludeInactive)
 				{
-					text += Main.BuildSQLStatement(this.data.LoginInfo.DatabaseType, "Active", 1, Main.DataType.oNumber);
+					query += Main.BuildSQLStatement(this.data.LoginInfo.DatabaseType, "Active", 1, Main.DataType.oNumber);
 				}
-				if (!string.IsNullOrEmpty(text))
+				if (!string.IsNullOrEmpty(query))
 				{
-					text = "SELECT TOP " + TopN+ " * FROM Letters WHERE " + text;
+					query = "SELECT TOP " + TopN+ " * FROM Letters WHERE " + query;
 				}
 				else
 				{
-					text = "SELECT TOP " + TopN + " * FROM Letters " + text;
+					query = "SELECT TOP " + TopN + " * FROM Letters " + query;
 				}
 				// The trim expects every condition to end with AND: cutting at the last AND and
 				// the space before it drops the trailing one.
-				if (text.IndexOf("AND") != -1)
+				if (query.IndexOf("AND") != -1)
 				{
-					text = text.Substring(0, text.LastIndexOf("AND") - 1);
+					query = query.Substring(0, query.LastIndexOf("AND") - 1);
                 }
 				// An OrderBy holding any character other than letters, digits, underscore, comma,
 				// space, period or brackets is ignored without error, and the rows come back
@@ -240,25 +240,25 @@ namespace LorviLio
 				{
 					if (Direction == Letter.Direction.Ascending)
 					{
-						text = text + " ORDER BY " + OrderBy + " ASC";
+						query = query + " ORDER BY " + OrderBy + " ASC";
                     }
 					else
 					{
 						if (Direction == Letter.Direction.Descending)
 						{
-							text = text + " ORDER BY " + OrderBy + " DESC";
+							query = query + " ORDER BY " + OrderBy + " DESC";
 						}
 					}
 				}
-				DataSet dataSet = this.data.ExecuteDataset(this.data.GetConnectionString(), text);
+				DataSet dataSet = this.data.ExecuteDataset(this.data.GetConnectionString(), query);
 				// Each row is reloaded through getLetter by its id, one extra query per row; an
 				// entry is null if that row is gone by the time it is reloaded.
 				if (dataSet.Tables[0].Rows.Count > 0)
 				{
-					Array.Resize<Letter>(ref array, dataSet.Tables[0].Rows.Count);
+					Array.Resize<Letter>(ref letters, dataSet.Tables[0].Rows.Count);
 					for (int i = 0; i < dataSet.Tables[0].Rows.Count; i++)
 					{
-						array[i] = this.getLetter(dataSet.Tables[0].Rows[i]["id"].ToString());
+						letters[i] = this.getLetter(dataSet.Tables[0].Rows[i]["id"].ToString());
 					}
 				}
 			}
@@ -266,7 +266,7 @@ namespace LorviLio
 			{
 				throw ex;
 			}
-			return array;
+			return letters;
 		}
 		private static bool IsSafeOrderBy(string orderBy)
 		{
@@ -320,16 +320,16 @@ namespace LorviLio
 		{
 			try
 			{
-				string text = "";
+				string query = "";
                 if (makePermanant)
 				{
-					text = "DELETE FROM Letters WHERE id = '" + Main.rq(this.strUID) + "'";
+					query = "DELETE FROM Letters WHERE id = '" + Main.rq(this.strUID) + "'";
 				}
 				else
 				{
-					text = "UPDATE Letters SET Active = 0 WHERE id = '" + Main.rq(this.strUID) + "'";
+					query = "UPDATE Letters SET Active = 0 WHERE id = '" + Main.rq(this.strUID) + "'";
 				}
-				if (!this.data.ExecuteNonQuery(this.data.GetConnectionString(), text))
+				if (!this.data.ExecuteNonQuery(this.data.GetConnectionString(), query))
 				{
 					throw this.data.LastDataError.GetException();
 				}
@@ -377,20 +377,20 @@ namespace LorviLio
 		{
 			try
 			{
-				Letter[] array = new Letter[0];
+				Letter[] letters = new Letter[0];
 				DataSet dataSet;
 				// Unlike Find, this has no row limit and no ordering.
 				string query = "SELECT * FROM Letters WHERE Active = 1";
 				dataSet = this.data.ExecuteDataset(this.data.GetConnectionString(), query);
 				if (dataSet.Tables[0].Rows.Count > 0)
 				{
-					Array.Resize<Letter>(ref array, dataSet.Tables[0].Rows.Count);
+					Array.Resize<Letter>(ref letters, dataSet.Tables[0].Rows.Count);
 					for (int i = 0; i < dataSet.Tables[0].Rows.Count; i++)
 					{
-						array[i] = this.getLetter(dataSet.Tables[0].Rows[i]["id"].ToString());
+						letters[i] = this.getLetter(dataSet.Tables[0].Rows[i]["id"].ToString());
 					}
 				}
-				return array;
+				return letters;
 			}
 			catch (Exception ex)
 			{

@@ -199,7 +199,7 @@ namespace LorviLio
 		}
 		public LienHolder[] Find(string OrderBy, LienHolder.Direction Direction, bool IncludeInactive, int TopN)
 		{
-			LienHolder[] array;
+			LienHolder[] lienHolders;
 			try
 			{
 				// Zero asks for every row; a limit of one billion covers that.
@@ -207,31 +207,31 @@ namespace LorviLio
 				{
 					TopN = 1000000000;
 				}
-				array = new LienHolder[0];
-				string text = "";
-				text = text + Main.BuildSQLStatement(this.data.LoginInfo.DatabaseType, "VehicleID", this.VehicleID, Main.DataType.oString);
-				text += Main.BuildSQLStatement(this.data.LoginInfo.DatabaseType, "FirstName", this.FirstName, Main.DataType.oString);
-				text += Main.BuildSQLStatement(this.data.LoginInfo.DatabaseType, "LastName", this.LastName, Main.DataType.oString);
-				text += Main.BuildSQLStatement(this.data.LoginInfo.DatabaseType, "City", this.City, Main.DataType.oString);
-				text += Main.BuildSQLStatement(this.data.LoginInfo.DatabaseType, "State", this.State, Main.DataType.oString);
-				text += Main.BuildSQLStatement(this.data.LoginInfo.DatabaseType, "Zip", this.Zip, Main.DataType.oString);
+				lienHolders = new LienHolder[0];
+				string query = "";
+				query = query + Main.BuildSQLStatement(this.data.LoginInfo.DatabaseType, "VehicleID", this.VehicleID, Main.DataType.oString);
+				query += Main.BuildSQLStatement(this.data.LoginInfo.DatabaseType, "FirstName", this.FirstName, Main.DataType.oString);
+				query += Main.BuildSQLStatement(this.data.LoginInfo.DatabaseType, "LastName", this.LastName, Main.DataType.oString);
+				query += Main.BuildSQLStatement(this.data.LoginInfo.DatabaseType, "City", this.City, Main.DataType.oString);
+				query += Main.BuildSQLStatement(this.data.LoginInfo.DatabaseType, "State", this.State, Main.DataType.oString);
+				query += Main.BuildSQLStatement(this.data.LoginInfo.DatabaseType, "Zip", this.Zip, Main.DataType.oString);
 				if (!IncludeInactive)
 				{
-					text += Main.BuildSQLStatement(this.data.LoginInfo.DatabaseType, "Active", 1, Main.DataType.oNumber);
+					query += Main.BuildSQLStatement(this.data.LoginInfo.DatabaseType, "Active", 1, Main.DataType.oNumber);
 				}
-				if (!string.IsNullOrEmpty(text))
+				if (!string.IsNullOrEmpty(query))
 				{
-					text = "SELECT TOP " + TopN + " * FROM LienHolders WHERE " + text;
+					query = "SELECT TOP " + TopN + " * FROM LienHolders WHERE " + query;
 				}
 				else
 				{
-					text = "SELECT TOP " + TopN + " * FROM LienHolders " + text;
+					query = "SELECT TOP " + TopN + " * FROM LienHolders " + query;
 				}
 				// The trim expects every condition to end with AND: cutting at the last AND and
 				// the space before it drops the trailing one.
-				if (text.IndexOf("AND") != -1)
+				if (query.IndexOf("AND") != -1)
 				{
-					text = text.Substring(0, text.LastIndexOf("AND") - 1);
+					query = query.Substring(0, query.LastIndexOf("AND") - 1);
 				}
 				// An OrderBy holding any character other than letters, digits, underscore, comma,
 				// space, period or brackets is ignored without error, and the rows come back
@@ -240,25 +240,25 @@ namespace LorviLio
 				{
 					if (Direction == LienHolder.Direction.Ascending)
 					{
-						text = text + " ORDER BY " + OrderBy + " ASC";
+						query = query + " ORDER BY " + OrderBy + " ASC";
 					}
 					else
 					{
 						if (Direction == LienHolder.Direction.Descending)
 						{
-							text = text + " ORDER BY " + OrderBy + " DESC";
+							query = query + " ORDER BY " + OrderBy + " DESC";
 						}
 					}
 				}
-				DataSet dataSet = this.data.ExecuteDataset(this.data.GetConnectionString(), text);
+				DataSet dataSet = this.data.ExecuteDataset(this.data.GetConnectionString(), query);
 				// Each row is reloaded through getLienHolder by its id, one extra query per row;
 				// an entry is null if that row is gone by the time it is reloaded.
 				if (dataSet.Tables[0].Rows.Count > 0)
 				{
-					Array.Resize<LienHolder>(ref array, dataSet.Tables[0].Rows.Count);
+					Array.Resize<LienHolder>(ref lienHolders, dataSet.Tables[0].Rows.Count);
 					for (int i = 0; i < dataSet.Tables[0].Rows.Count; i++)
 					{
-						array[i] = this.getLienHolder(dataSet.Tables[0].Rows[i]["id"].ToString());
+						lienHolders[i] = this.getLienHolder(dataSet.Tables[0].Rows[i]["id"].ToString());
 					}
 				}
 			}
@@ -266,7 +266,7 @@ namespace LorviLio
 			{
 				throw ex;
 			}
-			return array;
+			return lienHolders;
 		}
 		private static bool IsSafeOrderBy(string orderBy)
 		{
@@ -322,16 +322,16 @@ namespace LorviLio
 		{
 			try
 			{
-				string text = "";
+				string query = "";
 				if (makePermanant)
 				{
-					text = "DELETE FROM LienHolders WHERE id = '" + Main.rq(this.strUID) + "'";
+					query = "DELETE FROM LienHolders WHERE id = '" + Main.rq(this.strUID) + "'";
 				}
 				else
 				{
-					text = "UPDATE LienHolders SET Active = 0 WHERE id = '" + Main.rq(this.strUID) + "'";
+					query = "UPDATE LienHolders SET Active = 0 WHERE id = '" + Main.rq(this.strUID) + "'";
 				}
-				if (!this.data.ExecuteNonQuery(this.data.GetConnectionString(), text))
+				if (!this.data.ExecuteNonQuery(this.data.GetConnectionString(), query))
 				{
 					throw this.data.LastDataError.GetException();
 				}
@@ -379,7 +379,7 @@ namespace LorviLio
 		{
 			try
 			{
-				LienHolder[] array = new LienHolder[0];
+				LienHolder[] lienHolders = new LienHolder[0];
 				DataSet dataSet;
 				// Unlike Find, this has no row limit. Rows that share a Number come back in no set
 				// order.
@@ -387,13 +387,13 @@ namespace LorviLio
 				dataSet = this.data.ExecuteDataset(this.data.GetConnectionString(), query);
 				if (dataSet.Tables[0].Rows.Count > 0)
 				{
-					Array.Resize<LienHolder>(ref array, dataSet.Tables[0].Rows.Count);
+					Array.Resize<LienHolder>(ref lienHolders, dataSet.Tables[0].Rows.Count);
 					for (int i = 0; i < dataSet.Tables[0].Rows.Count; i++)
 					{
-						array[i] = this.getLienHolder(dataSet.Tables[0].Rows[i]["id"].ToString());
+						lienHolders[i] = this.getLienHolder(dataSet.Tables[0].Rows[i]["id"].ToString());
 					}
 				}
-				return array;
+				return lienHolders;
 			}
 			catch (Exception ex)
 			{
