@@ -1000,7 +1000,7 @@ namespace LorviLio
 			this.txtAuctionDate.Size = new System.Drawing.Size(498, 50);
 			this.txtAuctionDate.Style = DevComponents.DotNetBar.eDotNetBarStyle.Metro;
 			this.txtAuctionDate.TabIndex = 11;
-			this.txtAuctionDate.ButtonCustomClick += new System.EventHandler(this.dateDropDownl_Click);
+			this.txtAuctionDate.ButtonCustomClick += new System.EventHandler(this.dateDropDown_Click);
 			this.txtAuctionDate.Enter += new System.EventHandler(this.pageTwoTextBox_Enter);
 			// 
 			// lblAuctionDate
@@ -1058,7 +1058,7 @@ namespace LorviLio
 			this.txtAuctionTime.Size = new System.Drawing.Size(498, 50);
 			this.txtAuctionTime.Style = DevComponents.DotNetBar.eDotNetBarStyle.Metro;
 			this.txtAuctionTime.TabIndex = 12;
-			this.txtAuctionTime.ButtonCustomClick += new System.EventHandler(this.dateDropDownl_Click);
+			this.txtAuctionTime.ButtonCustomClick += new System.EventHandler(this.dateDropDown_Click);
 			this.txtAuctionTime.Enter += new System.EventHandler(this.pageTwoTextBox_Enter);
 			// 
 			// lblAuctionTime
@@ -1571,7 +1571,7 @@ namespace LorviLio
 			this.txtPickupDate.Style = DevComponents.DotNetBar.eDotNetBarStyle.Metro;
 			this.txtPickupDate.TabIndex = 27;
 			this.txtPickupDate.ValueChanged += new System.EventHandler(this.txtPickupDate_ValueChanged);
-			this.txtPickupDate.ButtonCustomClick += new System.EventHandler(this.dateDropDownl_Click);
+			this.txtPickupDate.ButtonCustomClick += new System.EventHandler(this.dateDropDown_Click);
 			this.txtPickupDate.Enter += new System.EventHandler(this.pageFiveTextBox_Enter);
 			// 
 			// txtLetterConfirmationNo
@@ -1655,7 +1655,7 @@ namespace LorviLio
 			this.txtLetterDateSent.Size = new System.Drawing.Size(490, 50);
 			this.txtLetterDateSent.Style = DevComponents.DotNetBar.eDotNetBarStyle.Metro;
 			this.txtLetterDateSent.TabIndex = 31;
-			this.txtLetterDateSent.ButtonCustomClick += new System.EventHandler(this.dateDropDownl_Click);
+			this.txtLetterDateSent.ButtonCustomClick += new System.EventHandler(this.dateDropDown_Click);
 			this.txtLetterDateSent.Enter += new System.EventHandler(this.pageFiveTextBox_Enter);
 			// 
 			// optLetterMailedNo
@@ -1752,7 +1752,7 @@ namespace LorviLio
 			this.txtLetterDateToMail.Size = new System.Drawing.Size(490, 50);
 			this.txtLetterDateToMail.Style = DevComponents.DotNetBar.eDotNetBarStyle.Metro;
 			this.txtLetterDateToMail.TabIndex = 28;
-			this.txtLetterDateToMail.ButtonCustomClick += new System.EventHandler(this.dateDropDownl_Click);
+			this.txtLetterDateToMail.ButtonCustomClick += new System.EventHandler(this.dateDropDown_Click);
 			this.txtLetterDateToMail.Enter += new System.EventHandler(this.pageFiveTextBox_Enter);
 			// 
 			// txtFocusBox

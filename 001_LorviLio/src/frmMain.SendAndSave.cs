@@ -194,7 +194,7 @@ namespace LorviLio
 			}
 		}
 
-		private void dateDropDownl_Click(System.Object sender, System.EventArgs e)
+		private void dateDropDown_Click(System.Object sender, System.EventArgs e)
 		{
 			// Alt+Down opens the drop-down of the control that has focus.
 			SendKeys.Send("%{DOWN}");
